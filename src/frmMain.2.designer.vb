@@ -1,0 +1,59 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents gbOptimize_Conversion As System.Windows.Forms.GroupBox
+    Friend WithEvents btOptimize_RemoveMeta As System.Windows.Forms.Button
+    Friend WithEvents tbOptimize_SubtitleCodecs As System.Windows.Forms.TextBox
+    Friend WithEvents tbOptimize_Subtiles As System.Windows.Forms.TextBox
+    Friend WithEvents tbOptimize_AudioCodecs As System.Windows.Forms.TextBox
+    Friend WithEvents tbOptimize_Audio As System.Windows.Forms.TextBox
+    Friend WithEvents cbOptimize_SubtitleType As System.Windows.Forms.ComboBox
+    Friend WithEvents cbOptimize_AudioType As System.Windows.Forms.ComboBox
+    Friend WithEvents cbOptimize_OnlySubtileCodecs As System.Windows.Forms.CheckBox
+    Friend WithEvents lbOptimize_KeepSubtitle As System.Windows.Forms.Label
+    Friend WithEvents cbOptimize_OnlyAudioCodecs As System.Windows.Forms.CheckBox
+    Friend WithEvents lbOptimize_KeepAudio As System.Windows.Forms.Label
+    Friend WithEvents btOptimize_Convert As System.Windows.Forms.Button
+    Friend WithEvents tcMain As System.Windows.Forms.TabControl
+    Friend WithEvents tpOptimize As System.Windows.Forms.TabPage
+    Friend WithEvents gbOptimize_Folder As System.Windows.Forms.GroupBox
+    Friend WithEvents cbOptimize_IgnoreEmptySubs As System.Windows.Forms.CheckBox
+    Friend WithEvents lbOptimize_OnlyFiles As System.Windows.Forms.Label
+    Friend WithEvents lbOptimize_Subtitlestreams As System.Windows.Forms.Label
+    Friend WithEvents lbOptimize_Audiostreams As System.Windows.Forms.Label
+    Friend WithEvents nudOptimize_Subtitle As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudOptimize_Audio As System.Windows.Forms.NumericUpDown
+    Friend WithEvents cbOptimize_InclSubFolders As System.Windows.Forms.CheckBox
+    Friend WithEvents btOptimize_Search As System.Windows.Forms.Button
+    Friend WithEvents btOptimize_Folder As System.Windows.Forms.Button
+    Friend WithEvents lbOptimize_Folder As System.Windows.Forms.Label
+    Friend WithEvents tbOptimize_Folder As System.Windows.Forms.TextBox
+    Friend WithEvents gbOptimize_Found As System.Windows.Forms.GroupBox
+    Friend WithEvents lvOptimize_MKV As System.Windows.Forms.ListView
+    Friend WithEvents chOptimize_Filename As System.Windows.Forms.ColumnHeader
+    Friend WithEvents chOptimize_Size As System.Windows.Forms.ColumnHeader
+    Friend WithEvents chOptimize_Duration As System.Windows.Forms.ColumnHeader
+    Friend WithEvents chOptimize_Audio As System.Windows.Forms.ColumnHeader
+    Friend WithEvents chOptimize_Subtitles As System.Windows.Forms.ColumnHeader
+    Friend WithEvents cmLV As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents miOptimize_SelectAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miOptimize_SelectNone As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miOptimize_SelectInvert As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tpSettings As System.Windows.Forms.TabPage
+    Friend WithEvents tpConversion As System.Windows.Forms.TabPage
+    Friend WithEvents gbConversion_Folder As System.Windows.Forms.GroupBox
+    Friend WithEvents cbConversion_InclSubFolders As System.Windows.Forms.CheckBox
+    Friend WithEvents btConversion_Search As System.Windows.Forms.Button
+    Friend WithEvents btConversion_Folder As System.Windows.Forms.Button
+    Friend WithEvents lbConversion_Folder As System.Windows.Forms.Label
+    Friend WithEvents tbConversion_Folder As System.Windows.Forms.TextBox
+    Friend WithEvents gbConversion_Found As System.Windows.Forms.GroupBox
+    Friend WithEvents lvConversion_MKV As System.Windows.Forms.ListView
+    Friend WithEvents chConversion_Filename As System.Windows.Forms.ColumnHeader
+    Friend WithEvents chConversion_Video As System.Windows.Forms.ColumnHeader
+    Friend WithEvents chConversion_Audio As System.Windows.Forms.ColumnHeader
+    Friend WithEvents gbConversion_Conversion As System.Windows.Forms.GroupBox
+    Friend WithEvents cbConversion_Profile As System.Windows.Forms.ComboBox
+    Friend WithEvents lbConversion_SelectConversion As System.Windows.Forms.Label
+
+End Class
