@@ -12,6 +12,7 @@ Partial Public Class frmMain
 
     Private Sub frmMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         SetVars()
+        ReNew_Protokoll()
         ' Both lists share one sorter instance.
         lvOptimize_MKV.ListViewItemSorter = lvwColumnSorter
         lvConversion_MKV.ListViewItemSorter = lvwColumnSorter

@@ -30,10 +30,12 @@ Module mAllgemein
     Ordner.Main = My.Application.Info.DirectoryPath
     Ordner.Languages = Path.Combine(Ordner.Main, "Languages")
     Ordner.Profiles = Path.Combine(Ordner.Main, "Profiles")
+    Ordner.Logging = Path.Combine(Ordner.Main, "Logging")
 
     ' CreateDirectory does nothing when the folder already exists, so this can run on every start.
     Directory.CreateDirectory(Ordner.Profiles)
     Directory.CreateDirectory(Ordner.Languages)
+    Directory.CreateDirectory(Ordner.Logging)
 
     Dateien.Settings = Path.Combine(Ordner.Main, My.Application.Info.Title & ".Settings.xml")
 

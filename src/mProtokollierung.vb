@@ -69,13 +69,13 @@ Module mProtokollierung
     End Sub
 
     Private Sub Protokollierung(Protokoll As cProtokoll)
-        For Each Text In Protokoll.Text.Split(strSep)
+        For Each strText As String In Protokoll.Text.Split(strSep)
             Dim stamp As String = Now.ToString("yyyy-MM-dd HH:mm:ss,fff")
             If Protokoll.ID = "" Then
                 Protokoll.ID = "0"
             End If
             ' Type comes before module, padded to 6 and 20 characters.
-            Dim aLine As String = String.Format("[{0}] [{2,-6}] [{1,-20}] [{3,-3}] {4}", stamp, Protokoll.Modul.ToString.ToUpper, Protokoll.Typ.ToString.ToUpper, Protokoll.ID, Text)
+            Dim aLine As String = String.Format("[{0}] [{2,-6}] [{1,-20}] [{3,-3}] {4}", stamp, Protokoll.Modul.ToString.ToUpper, Protokoll.Typ.ToString.ToUpper, Protokoll.ID, strText)
             Try
                 ' Write errors are ignored, so the entry is lost instead of stopping the program.
                 My.Computer.FileSystem.WriteAllText(Dateien.LOG_Protokollierung, aLine & ControlChars.NewLine, True, System.Text.Encoding.Default)

@@ -1,0 +1,109 @@
+Imports System.Reflection
+Imports MKV_Optimizer_v3
+
+''' <summary>
+''' Makes the media the tests read, with Debian's ffmpeg and mkvmerge, and starts frmMain in this
+''' process as the program does, with the MKVToolNix and FFmpeg folders pointed at stubs/.
+''' </summary>
+Module Harness
+    Public ReadOnly Stubs As String = FindStubs()
+
+    Private Function FindStubs() As String
+        Dim strDir As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until Directory.Exists(Path.Combine(strDir, "stubs"))
+            strDir = Path.GetDirectoryName(strDir.TrimEnd("/"c))
+        Loop
+        Return Path.Combine(strDir, "stubs")
+    End Function
+
+    Public Function RunTool(strProgram As String, strArguments As String, Optional strDir As String = "") As String
+        Dim pro As New Process
+        pro.StartInfo.FileName = strProgram
+        pro.StartInfo.Arguments = strArguments
+        pro.StartInfo.WorkingDirectory = strDir
+        pro.StartInfo.UseShellExecute = False
+        pro.StartInfo.RedirectStandardOutput = True
+        pro.Start()
+        Dim strOut As String = pro.StandardOutput.ReadToEnd
+        pro.WaitForExit()
+        Return strOut
+    End Function
+
+    Public Function NewFolder() As String
+        Dim strDir As String = Path.Combine(Path.GetTempPath, "mkvopt-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(strDir)
+        Return strDir
+    End Function
+
+    ''' <summary>
+    ''' A film of 3 s: video (id 0), AAC audio ger "Deutsch" (1), eng (2), und (3); subtitles ger
+    ''' forced (4) and eng (5); title "Titel"; one attachment. With bolSubtitleFirst the subtitles
+    ''' come before the audio, so the ids are not in the order video, audio, subtitles.
+    ''' </summary>
+    Public Function MakeMkv(strFolder As String, strName As String, Optional bolSubtitleFirst As Boolean = False) As String
+        Dim strWork As String = NewFolder()
+        RunTool("/usr/bin/ffmpeg", "-loglevel error -f lavfi -i testsrc=duration=3:size=320x240:rate=25 -f lavfi -i sine=duration=3 -f lavfi -i sine=frequency=660:duration=3 -f lavfi -i sine=frequency=880:duration=3 -map 0 -map 1 -map 2 -map 3 -c:v libx264 -c:a aac -metadata:s:a:0 language=ger -metadata:s:a:0 title=Deutsch -metadata:s:a:1 language=eng -metadata:s:a:2 language=und base.mkv", strWork)
+        File.WriteAllText(Path.Combine(strWork, "de.srt"), "1" & vbLf & "00:00:00,500 --> 00:00:02,000" & vbLf & "Hallo" & vbLf)
+        File.WriteAllText(Path.Combine(strWork, "en.srt"), "1" & vbLf & "00:00:00,500 --> 00:00:02,000" & vbLf & "Hello" & vbLf)
+        File.WriteAllText(Path.Combine(strWork, "notes.txt"), "notes")
+        Dim strOut As String = Path.Combine(strFolder, strName)
+        Dim strSubs As String = "--language 0:ger --forced-display-flag 0:1 de.srt --language 0:eng en.srt"
+        Dim strArgs As String = If(bolSubtitleFirst, "--no-audio base.mkv " & strSubs & " --no-video base.mkv", "base.mkv " & strSubs)
+        RunTool("/usr/bin/mkvmerge", "-q -o """ & strOut & """ --title Titel " & strArgs & " --attachment-mime-type text/plain --attach-file notes.txt", strWork)
+        Directory.Delete(strWork, True)
+        Return strOut
+    End Function
+
+    ''' <summary>What mkvmerge reads back from a file, as JSON text.</summary>
+    Public Function Identify(strFile As String) As String
+        Return RunTool("/usr/bin/mkvmerge", "-J """ & strFile & """")
+    End Function
+
+    ''' <summary>
+    ''' Writes the settings file the program reads at start, then opens frmMain as the program does.
+    ''' </summary>
+    Public Function StartMain(Optional setup As Action(Of cSettings) = Nothing) As frmMain
+        SetVars()
+        Dim oSettings As New cSettings With {.Path_MKVToolnix = Stubs, .Path_FFmpeg = Stubs}
+        If setup IsNot Nothing Then setup(oSettings)
+        Serialize(Dateien.Settings, oSettings)
+        Silent = True
+        Dim frm As New frmMain
+        frm.Show()
+        Application.DoEvents()
+        Return frm
+    End Function
+
+    Public Function Ctl(Of T As Control)(frm As Form, strName As String) As T
+        Return DirectCast(frm.Controls.Find(strName, True)(0), T)
+    End Function
+
+    ''' <summary>Calls a handler of the form that no control of a test can reach.</summary>
+    Public Sub Raise(target As Object, strMethod As String, e As EventArgs)
+        target.GetType.GetMethod(strMethod, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, New Object() {target, e})
+    End Sub
+
+    ''' <summary>
+    ''' Runs the action while a timer answers the first dialog it opens with the given button, and
+    ''' returns that dialog's title ("" when none opened).
+    ''' </summary>
+    Public Function AnswerDialog(action As Action, Optional answer As Action(Of Form) = Nothing) As String
+        Dim strTitle As String = ""
+        Dim owner As Form = Form.ActiveForm
+        Dim tm As New Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub()
+                                For Each frm As Form In Application.OpenForms
+                                    If frm.Modal Then
+                                        tm.Stop()
+                                        strTitle = frm.Text
+                                        If answer Is Nothing Then frm.DialogResult = DialogResult.Yes Else answer(frm)
+                                        Exit For
+                                    End If
+                                Next
+                            End Sub
+        tm.Start()
+        action()
+        tm.Stop()
+        Return strTitle
+    End Function
+End Module

@@ -1,0 +1,74 @@
+Imports MKV_Optimizer_v3
+
+Public Class StartTests
+    <Fact>
+    Public Sub Start_WritesSettingsLanguageAndLog_AndShowsMkvToolNixVersion()
+        Dim frm As frmMain = StartMain()
+        frm.Close()
+        Dim strOldLog As String = File.ReadAllText(Dateien.LOG_Protokollierung)
+        frm = StartMain()
+
+        Assert.StartsWith("MKVToolNix: v", frm.lbMKVVer.Text)
+        Assert.True(File.Exists(Dateien.Settings))
+        Assert.Contains("Waiting for user...", File.ReadAllText(Dateien.Language))
+        Assert.Contains("[START", File.ReadAllText(Dateien.LOG_Protokollierung))
+        ' The log of the start before has moved to slot 1.
+        Assert.Equal(strOldLog, File.ReadAllText(String.Format(Path.Combine(Ordner.Logging, Dateien.LOG_Protokollierungen), 1)))
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Navigation_ButtonsOpenTheirPage()
+        Dim frm As frmMain = StartMain()
+        frm.btSettings.PerformClick()
+        Assert.Same(frm.tpSettings, frm.tcMain.SelectedTab)
+        frm.btOptimize.PerformClick()
+        Assert.Same(frm.tpOptimize, frm.tcMain.SelectedTab)
+        frm.Close()
+    End Sub
+End Class
+
+Public Class MediaTests
+    <Fact>
+    Public Sub GetMediaInfo_ReadsTracksLanguagesForcedAndAttachments()
+        Dim strFile As String = MakeMkv(NewFolder(), "film.mkv")
+        Dim mInfo As CMediaInfo = New CMedia With {.MkvPfad = Stubs}.GetMediaInfo(strFile)
+
+        Assert.Equal("film.mkv", mInfo.Filename)
+        Assert.Equal(New FileInfo(strFile).Length, mInfo.Filesize)
+        Assert.InRange(mInfo.Duration, 2.9, 3.2)
+        Assert.Equal(0, mInfo.Video.Single.TrackId)
+        Assert.Equal(New Size(320, 240), mInfo.Video.Single.Pixel)
+        Assert.Equal({"1-ger-Deutsch", "2-eng-", "3-und-"}, mInfo.Audio.Select(Function(a) a.TrackId & "-" & a.Language & "-" & a.Name))
+        Assert.All(mInfo.Audio, Sub(a) Assert.Equal("A_AAC", a.CodecId))
+        Assert.Equal(1, mInfo.Audio(0).Channel)
+        Assert.Equal(44100, mInfo.Audio(0).SampleFreq)
+        Assert.Equal({"4-ger-True", "5-eng-False"}, mInfo.Subtitles.Select(Function(s) s.TrackId & "-" & s.Language & "-" & s.Forced))
+        ' The track statistics tags that follow the tracks give no track a name.
+        Assert.Equal("", mInfo.Subtitles(1).Name)
+        Assert.Equal(1, mInfo.Attachments.Count)
+    End Sub
+End Class
+
+Public Class OptimizeSearchTests
+    <Fact>
+    Public Sub Search_ListsEveryFileWithSizeLengthAudioAndSubtitles()
+        Dim strFolder As String = NewFolder()
+        MakeMkv(strFolder, "a.mkv")
+        Directory.CreateDirectory(Path.Combine(strFolder, "sub"))
+        MakeMkv(Path.Combine(strFolder, "sub"), "b.mk3d")
+        Dim frm As frmMain = StartMain()
+        frm.tbOptimize_Folder.Text = strFolder
+        frm.btOptimize_Search.PerformClick()
+
+        Assert.Equal({"a.mkv", "b.mk3d"}, frm.lvOptimize_MKV.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).OrderBy(Function(s) s))
+        Dim itm As ListViewItem = frm.lvOptimize_MKV.Items(0)
+        Assert.EndsWith(" KB", itm.SubItems(1).Text)
+        Assert.Equal("00:00:03", itm.SubItems(2).Text)
+        Assert.Equal("1-ger (Deutsch, A_AAC),  2-eng (A_AAC),  3-und (A_AAC)", itm.SubItems(3).Text)
+        Assert.Equal("4-ger-F (S_TEXT/UTF8), 5-eng (S_TEXT/UTF8)", itm.SubItems(4).Text)
+        Assert.Equal("ger, eng, und", frm.tbOptimize_Audio.Text)
+        Assert.Equal("S_TEXT/UTF8", frm.tbOptimize_SubtitleCodecs.Text)
+        frm.Close()
+    End Sub
+End Class
