@@ -81,6 +81,8 @@ Partial Public Class frmMain
                     Next
                     btOptimize_Convert_Click(sender, Nothing)
                     Application.Exit()
+                    ' The form is closed now and must not be shown again below.
+                    Exit Sub
                 End If
             End If
         End If

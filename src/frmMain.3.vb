@@ -199,8 +199,8 @@ Partial Public Class frmMain
                         ' Keeps the path relative to the search root. Example: root C:\Films,
                         ' input C:\Films\A\x.mkv, default C:\Films\A\Remux\x.mkv. That becomes
                         ' D:\Out\A\Remux\x.mkv, and the next line makes it D:\Out\A\x.mkv.
-                        strFilenameOutput = Path.Combine(strNewMkvFolder, strFilenameOutput.Substring(tbOptimize_Folder.Text.Length).TrimStart("\"c))
-                        strFilenameOutput = strFilenameOutput.Replace("\Remux\", "\")
+                        strFilenameOutput = Path.Combine(strNewMkvFolder, strFilenameOutput.Substring(tbOptimize_Folder.Text.Length).TrimStart(Path.DirectorySeparatorChar))
+                        strFilenameOutput = strFilenameOutput.Replace(Path.DirectorySeparatorChar & "Remux" & Path.DirectorySeparatorChar, Path.DirectorySeparatorChar)
                         If Not Directory.Exists(Path.GetDirectoryName(strFilenameOutput)) Then Directory.CreateDirectory(Path.GetDirectoryName(strFilenameOutput))
                     Else
                         strFilenameOutput = Path.Combine(strNewMkvFolder, Path.GetFileName(strFilenameOutput))
@@ -410,8 +410,10 @@ Partial Public Class frmMain
 
                 Do
                     ' Kill does not end the loop by itself. The loop leaves only once HasExited is
-                    ' true.
-                    If bolOptimize_Cancel = True Then proOptimize.Kill()
+                    ' true; a Kill that comes after the process has ended fails and is ignored.
+                    If bolOptimize_Cancel = True Then
+                        Try : proOptimize.Kill() : Catch ex As Exception : End Try
+                    End If
 
                     If proOptimize.HasExited Then
                         Exit Do
@@ -512,6 +514,9 @@ Partial Public Class frmMain
 
 #Region "#Optimize: Change Track-Language"
             If Not bolOptimize_Cancel Then
+                ' Where the new file was written beside the old one (Remux or new folder), the new
+                ' file is the one edited below; the old one may already be deleted or renamed.
+                If File.Exists(strFilenameOutput) Then strFilenameInput = strFilenameOutput
                 Status("MKVPropEdit: '" & Path.GetFileNameWithoutExtension(strFilenameInput) & "' ...")
 
                 ' Only when mkvmerge did not run for dropped tracks. In that case the undefined

@@ -54,10 +54,33 @@ Module Harness
         Return strOut
     End Function
 
-    ''' <summary>What mkvmerge reads back from a file, as JSON text.</summary>
-    Public Function Identify(strFile As String) As String
-        Return RunTool("/usr/bin/mkvmerge", "-J """ & strFile & """")
+    Private Function Identify(strFile As String) As Object
+        Return New System.Web.Script.Serialization.JavaScriptSerializer().DeserializeObject(RunTool("/usr/bin/mkvmerge", "-J """ & strFile & """"))
     End Function
+
+    ''' <summary>
+    ''' What mkvmerge reads back from a file: one entry a track in the file's order, "type language",
+    ''' then " default" and " forced" where those flags are set.
+    ''' </summary>
+    Public Function Tracks(strFile As String) As String()
+        Return CType(Identify(strFile)("tracks"), Object()).Select(Function(t) String.Format("{0} {1}{2}{3}", t("type"), t("properties")("language"), If(t("properties")("default_track"), " default", ""), If(t("properties")("forced_track"), " forced", ""))).ToArray
+    End Function
+
+    ''' <summary>Title, names, attachments and tags, as mkvmerge reads them.</summary>
+    Public Function Meta(strFile As String) As String
+        Dim oJson As Object = Identify(strFile)
+        Dim strNames As String = String.Join(",", CType(oJson("tracks"), Object()).Select(Function(t) If(t("properties").ContainsKey("track_name"), t("properties")("track_name"), "")))
+        Return String.Format("title={0} names={1} attachments={2} tags={3}", If(oJson("container")("properties").ContainsKey("title"), oJson("container")("properties")("title"), ""), strNames, oJson("attachments").Length, oJson("track_tags").Length + oJson("global_tags").Length)
+    End Function
+
+    ''' <summary>Searches the folder on the Optimize page and ticks every file found.</summary>
+    Public Sub SearchAndTick(frm As frmMain, strFolder As String)
+        frm.tbOptimize_Folder.Text = strFolder
+        frm.btOptimize_Search.PerformClick()
+        For Each itm As ListViewItem In frm.lvOptimize_MKV.Items
+            itm.Checked = True
+        Next
+    End Sub
 
     ''' <summary>
     ''' Writes the settings file the program reads at start, then opens frmMain as the program does.
@@ -78,9 +101,9 @@ Module Harness
         Return DirectCast(frm.Controls.Find(strName, True)(0), T)
     End Function
 
-    ''' <summary>Calls a handler of the form that no control of a test can reach.</summary>
-    Public Sub Raise(target As Object, strMethod As String, e As EventArgs)
-        target.GetType.GetMethod(strMethod, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, New Object() {target, e})
+    ''' <summary>Calls a protected or private member, such as a control's OnDoubleClick.</summary>
+    Public Sub Raise(target As Object, strMethod As String, ParamArray args As Object())
+        target.GetType.GetMethod(strMethod, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, args)
     End Sub
 
     ''' <summary>

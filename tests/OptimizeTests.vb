@@ -1,0 +1,227 @@
+Imports MKV_Optimizer_v3
+
+Public Class OptimizeConvertTests
+    Private Const Original As String = "video und|audio ger default|audio eng|audio und|subtitles ger default forced|subtitles eng default"
+
+    <Fact>
+    Public Sub Convert_ByLanguage_KeepsWantedTracks_SetsUndLanguageAndDefault_KeepsDatesAndBackup()
+        Dim strFolder As String = NewFolder()
+        Dim strFile As String = MakeMkv(strFolder, "film.mkv")
+        Assert.Equal(Original, String.Join("|", Tracks(strFile)))
+        Dim datOld As New Date(2001, 2, 3, 4, 5, 6)
+        File.SetLastWriteTime(strFile, datOld)
+        File.SetAttributes(strFile, FileAttributes.ReadOnly)
+        Dim frm As frmMain = StartMain(Sub(s) s.Default_UND_value = "fre")
+        SearchAndTick(frm, strFolder)
+        frm.tbOptimize_Audio.Text = "eng, und"
+        frm.tbOptimize_Subtiles.Text = "eng"
+        frm.btOptimize_Convert.PerformClick()
+
+        ' The forced German subtitle stays; the first language asked for gets the default flag.
+        Assert.Equal("video und|audio eng default|audio fre|subtitles ger default forced|subtitles eng default", String.Join("|", Tracks(strFile)))
+        Assert.Equal(Original, String.Join("|", Tracks(strFile & ".bak")))
+        Assert.Equal(datOld, File.GetLastWriteTime(strFile))
+        Assert.False(File.GetAttributes(strFile).HasFlag(FileAttributes.ReadOnly))
+        Assert.False(frm.lvOptimize_MKV.Items(0).Checked)
+        Assert.True(frm.btOptimize_Convert.Visible)
+        frm.Close()
+    End Sub
+
+    ''' <summary>
+    ''' The file is A/film.mkv under the searched folder R; O is the new folder. Only German audio is
+    ''' kept, so the new file has 1 audio track and the old one 3.
+    ''' </summary>
+    <Theory>
+    <InlineData("bak", "R/A/film.mkv=1|R/A/film.mkv.bak=3")>
+    <InlineData("remux", "R/A/Remux/film.mkv=1|R/A/film.mkv=3")>
+    <InlineData("delete", "R/A/film.mkv=1")>
+    <InlineData("new", "O/film.mkv=1|R/A/film.mkv=3")>
+    <InlineData("new-structure", "O/A/film.mkv=1|R/A/film.mkv=3")>
+    <InlineData("new-delete", "O/film.mkv=1")>
+    <InlineData("new-rename", "O/film.mkv=1|R/A/film.mkv.bak=3")>
+    Public Sub Convert_EachOldFileMode_PutsNewAndOldFileInPlace(strMode As String, strExpected As String)
+        Dim strTop As String = NewFolder()
+        Dim strRoot As String = Path.Combine(strTop, "R")
+        Directory.CreateDirectory(Path.Combine(strRoot, "A"))
+        Directory.CreateDirectory(Path.Combine(strTop, "O"))
+        MakeMkv(Path.Combine(strRoot, "A"), "film.mkv")
+        Dim frm As frmMain = StartMain(Sub(s)
+                                           s.Rename_File = (strMode = "bak")
+                                           s.Move_File_to_REMUX = (strMode = "remux")
+                                           s.Delete_Original_File = (strMode = "delete")
+                                           s.Copy_File_to_new_Folder = strMode.StartsWith("new")
+                                           s.nf_Save_Remuxed_Files_in = Path.Combine(strTop, "O")
+                                           s.nf_Preserve_Folder_structure = (strMode = "new-structure")
+                                           s.nf_Delete_Original_File = (strMode = "new-delete")
+                                           s.nf_Rename_File = (strMode = "new-rename")
+                                       End Sub)
+        SearchAndTick(frm, strRoot)
+        frm.tbOptimize_Audio.Text = "ger"
+        frm.btOptimize_Convert.PerformClick()
+        frm.Close()
+
+        Dim loFiles = Directory.GetFiles(strTop, "*", SearchOption.AllDirectories).OrderBy(Function(f) f, StringComparer.Ordinal)
+        Assert.Equal(strExpected, String.Join("|", loFiles.Select(Function(f) f.Substring(strTop.Length + 1) & "=" & Tracks(f).Count(Function(t) t.StartsWith("audio")))))
+    End Sub
+
+    <Fact>
+    Public Sub Convert_ByTrackId_KeepsListedAndForcedTracks()
+        Dim strFolder As String = NewFolder()
+        Dim strFile As String = MakeMkv(strFolder, "film.mkv")
+        Dim frm As frmMain = StartMain(Sub(s) s.Default_UND_value = "fre")
+        SearchAndTick(frm, strFolder)
+        frm.cbOptimize_AudioType.SelectedIndex = 1
+        frm.tbOptimize_Audio.Text = "1; 3"
+        frm.cbOptimize_SubtitleType.SelectedIndex = 1
+        frm.tbOptimize_Subtiles.Text = "5"
+        frm.btOptimize_Convert.PerformClick()
+        frm.Close()
+
+        Assert.Equal("video und|audio ger default|audio fre|subtitles ger default forced|subtitles eng default", String.Join("|", Tracks(strFile)))
+    End Sub
+
+    <Fact>
+    Public Sub Convert_NonNumericTrackId_StopsBeforeAnyFileIsTouched()
+        Dim strFolder As String = NewFolder()
+        Dim strFile As String = MakeMkv(strFolder, "film.mkv")
+        Dim frm As frmMain = StartMain()
+        SearchAndTick(frm, strFolder)
+        frm.cbOptimize_SubtitleType.SelectedIndex = 1
+        frm.tbOptimize_Subtiles.Text = "4, x"
+        Dim strMeta As String = Meta(strFile)
+        Silent = False
+        Dim strTitle As String = AnswerDialog(Sub() frm.btOptimize_Convert.PerformClick())
+        frm.Close()
+
+        Assert.Equal("Information", strTitle)
+        Assert.Equal(Original, String.Join("|", Tracks(strFile)))
+        Assert.Equal({strFile}, Directory.GetFiles(strFolder))
+        Assert.Equal(strMeta, Meta(strFile))
+    End Sub
+
+    <Fact>
+    Public Sub Convert_TracksOutOfOrder_WritesVideoAudioSubtitles()
+        Dim strFolder As String = NewFolder()
+        Dim strFile As String = MakeMkv(strFolder, "film.mkv", bolSubtitleFirst:=True)
+        Dim frm As frmMain = StartMain()
+        SearchAndTick(frm, strFolder)
+        frm.btOptimize_Convert.PerformClick()
+        frm.Close()
+
+        Assert.Equal(Original, String.Join("|", Tracks(strFile)))
+        Assert.True(File.Exists(strFile & ".bak"))
+    End Sub
+
+    <Fact>
+    Public Sub Cancel_StopsTheRun_AndLeavesTheFilesAsTheyWere()
+        Dim strFolder As String = NewFolder()
+        MakeMkv(strFolder, "a.mkv")
+        MakeMkv(strFolder, "b.mkv")
+        Dim frm As frmMain = StartMain()
+        SearchAndTick(frm, strFolder)
+        frm.tbOptimize_Audio.Text = "ger"
+        Dim tm As New Timer With {.Interval = 1}
+        AddHandler tm.Tick, Sub()
+                                tm.Stop()
+                                frm.btOptimize_Cancel.PerformClick()
+                            End Sub
+        tm.Start()
+        frm.btOptimize_Convert.PerformClick()
+
+        Assert.Equal({"a.mkv", "b.mkv"}, Directory.GetFiles(strFolder).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
+        Assert.All(Directory.GetFiles(strFolder), Sub(f) Assert.Equal(3, Tracks(f).Count(Function(t) t.StartsWith("audio"))))
+        Assert.True(frm.btOptimize_Convert.Visible)
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub RemoveMetatags_StripsTitleNamesTagsAndAttachmentsInPlace()
+        Dim strFolder As String = NewFolder()
+        Dim strFile As String = MakeMkv(strFolder, "film.mkv")
+        Dim datOld As New Date(2001, 2, 3, 4, 5, 6)
+        File.SetLastWriteTime(strFile, datOld)
+        Dim frm As frmMain = StartMain()
+        SearchAndTick(frm, strFolder)
+        frm.btOptimize_RemoveMeta.PerformClick()
+        frm.Close()
+
+        Assert.Equal("title= names=,,,,, attachments=0 tags=0", Meta(strFile))
+        Assert.Equal(Original, String.Join("|", Tracks(strFile)))
+        Assert.Equal(datOld, File.GetLastWriteTime(strFile))
+    End Sub
+End Class
+
+Public Class OptimizeListTests
+    <Fact>
+    Public Sub Filters_RefillTheList()
+        Dim strFolder As String = NewFolder()
+        Dim strFile As String = MakeMkv(strFolder, "a.mkv")
+        RunTool("/usr/bin/mkvmerge", "-q -o b.mkv -a 1 -S a.mkv", strFolder)
+        Dim frm As frmMain = StartMain()
+        Dim listed = Function() String.Join(",", frm.lvOptimize_MKV.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+        frm.tbOptimize_Folder.Text = strFolder
+        frm.btOptimize_Search.PerformClick()
+        Assert.Equal("a.mkv", listed())
+        frm.nudOptimize_Audio.Value = 0
+        Assert.Equal("a.mkv,b.mkv", listed())
+        frm.cbOptimize_IgnoreEmptySubs.Checked = True
+        Assert.Equal("a.mkv", listed())
+        frm.nudOptimize_Subtitle.Value = 2
+        Assert.Equal("", listed())
+        frm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ContextMenu_TicksAndOpensTheFolder_DoubleClickOpensGui_ColumnClickSorts()
+        Dim strFolder As String = NewFolder()
+        MakeMkv(strFolder, "a.mkv")
+        RunTool("/usr/bin/mkvmerge", "-q -o b.mkv -S a.mkv", strFolder)
+        ' A tool folder whose Explorer and MKVToolNix GUI write down what they were asked to open.
+        Dim strTools As String = NewFolder()
+        For Each strTool In {"mkvinfo.exe", "mkvmerge.exe", "mkvpropedit.exe"}
+            File.Copy(Path.Combine(Stubs, strTool), Path.Combine(strTools, strTool))
+        Next
+        For Each strTool In {"explorer.exe", "mkvtoolnix-gui.exe"}
+            File.WriteAllText(Path.Combine(strTools, strTool), "#!/bin/sh" & vbLf & "echo ""$@"" > """ & Path.Combine(strTools, strTool) & ".txt""" & vbLf)
+            RunTool("/bin/chmod", "+x """ & Path.Combine(strTools, strTool) & """")
+        Next
+        Environment.SetEnvironmentVariable("PATH", strTools & ":" & Environment.GetEnvironmentVariable("PATH"))
+        Dim frm As frmMain = StartMain(Sub(s) s.Path_MKVToolnix = strTools)
+        frm.tbOptimize_Folder.Text = strFolder
+        frm.btOptimize_Search.PerformClick()
+        Dim checkedNames = Function() String.Join(",", frm.lvOptimize_MKV.Items.Cast(Of ListViewItem).Where(Function(i) i.Checked).Select(Function(i) i.Text))
+
+        ' As Mono does on a right click on the list, and then on a click on a menu item (its
+        ' PerformClick does not reach the menu's ItemClicked).
+        Raise(frm.cmLV, "SetSourceControl", frm.lvOptimize_MKV)
+        Dim click = Sub(mi As ToolStripItem) Raise(frm.cmLV, "OnItemClicked", New ToolStripItemClickedEventArgs(mi))
+        click(frm.miOptimize_SelectAll)
+        Assert.Equal("a.mkv,b.mkv", checkedNames())
+        frm.lvOptimize_MKV.Items(0).Checked = False
+        click(frm.miOptimize_SelectInvert)
+        Assert.Equal("a.mkv", checkedNames())
+        click(frm.miOptimize_SelectNone)
+        Assert.Equal("", checkedNames())
+
+        frm.lvOptimize_MKV.Items(1).Selected = True
+        click(frm.miOptimize_OpenFilePath)
+        Raise(frm.lvOptimize_MKV, "OnDoubleClick", EventArgs.Empty)
+        Assert.Equal("b.mkv", checkedNames())
+        Dim waitFor = Function(f As String)
+                          For i = 1 To 100
+                              If File.Exists(f) AndAlso File.ReadAllText(f) <> "" Then Exit For
+                              Threading.Thread.Sleep(50)
+                          Next
+                          Return File.ReadAllText(f).Trim
+                      End Function
+        Assert.Equal(strFolder, waitFor(Path.Combine(strTools, "explorer.exe.txt")))
+        Assert.Equal(Path.Combine(strFolder, "b.mkv"), waitFor(Path.Combine(strTools, "mkvtoolnix-gui.exe.txt")))
+
+        ' The size column sorts by the byte count; a second click turns the order round.
+        Raise(frm.lvOptimize_MKV, "OnColumnClick", New ColumnClickEventArgs(1))
+        Assert.Equal("b.mkv", frm.lvOptimize_MKV.Items(0).Text)
+        Raise(frm.lvOptimize_MKV, "OnColumnClick", New ColumnClickEventArgs(1))
+        Assert.Equal("a.mkv", frm.lvOptimize_MKV.Items(0).Text)
+        frm.Close()
+    End Sub
+End Class
