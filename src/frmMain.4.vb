@@ -411,14 +411,14 @@ Partial Public Class frmMain
         pnSettings_CreateFileFolder.Enabled = rbSettings_NewFolder.Checked
     End Sub
 
-    Private Sub cbSettings_Delete_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub cbSettings_Delete_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cbSettings_Delete.CheckedChanged
         ' Delete and rename are kept mutually exclusive: checking one unchecks the other.
         If cbSettings_Delete.Checked Then
             cbSettings_RenameFile.Checked = False
         End If
     End Sub
 
-    Private Sub cbSettings_RenameFile_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub cbSettings_RenameFile_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cbSettings_RenameFile.CheckedChanged
         If cbSettings_RenameFile.Checked Then
             cbSettings_Delete.Checked = False
         End If
