@@ -16,52 +16,55 @@ Public Class CMedia
         Dim mInfo As New CMediaInfo With {.Folder = Path.GetDirectoryName(strFile), .Filename = Path.GetFileName(strFile)}
         If File.Exists(strFile) Then mInfo.Filesize = New FileInfo(strFile).Length
 
-        Dim oTrack As Object = Nothing
+        ' The entries of the track being read. They come in any order, so the track is built at its
+        ' end.
+        Dim dicTrack As Dictionary(Of String, String) = Nothing
         For Each strLine As String In RunTool("mkvinfo.exe", "--ui-language en """ & strFile & """").Split(New Char() {ControlChars.Cr, ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
             ' Every entry is "|  + Name: Value"; the depth of the tree is not needed.
             Dim strEntry As String = strLine.TrimStart("|"c, " "c, "+"c)
             Dim iSep As Integer = strEntry.IndexOf(": ", StringComparison.Ordinal)
             Dim strName As String = If(iSep = -1, strEntry, strEntry.Substring(0, iSep))
             Dim strValue As String = If(iSep = -1, "", strEntry.Substring(iSep + 2).Trim)
-            ' A new element of the segment (Tags, Chapters …) ends the last track, whose names
-            ' must not be taken from a tag.
-            If strLine.StartsWith("|+") Then oTrack = Nothing
 
-            Try
-                Select Case strName
-                    Case "Duration"
-                        ' "00:16:58.260000000": TimeSpan takes at most seven decimals.
-                        mInfo.Duration = TimeSpan.Parse(strValue.Substring(0, Math.Min(strValue.Length, 16)), CultureInfo.InvariantCulture).TotalSeconds
-                    Case "Track"
-                        oTrack = Nothing
-                    Case "Track number"
-                        oTrack = Regex.Match(strValue, "mkvextract: (\d+)").Groups(1).Value
-                    Case "Track type"
-                        Dim iTrackId As Integer = CInt(oTrack)
-                        Select Case strValue
-                            Case "video" : oTrack = New CVideo With {.TrackId = iTrackId} : mInfo.Video.Add(oTrack)
-                            Case "audio" : oTrack = New CAudio With {.TrackId = iTrackId} : mInfo.Audio.Add(oTrack)
-                            Case "subtitles" : oTrack = New CSubtitles With {.TrackId = iTrackId} : mInfo.Subtitles.Add(oTrack)
-                            Case Else : oTrack = Nothing
-                        End Select
-                    Case "Language" : oTrack.Language = strValue
-                    Case "Name" : oTrack.Name = strValue
-                    Case "Codec ID" : oTrack.CodecId = strValue
-                    Case "Channels" : oTrack.Channel = CInt(strValue)
-                    Case "Sampling frequency" : oTrack.SampleFreq = Double.Parse(strValue, CultureInfo.InvariantCulture)
-                    Case """Forced display"" flag" : oTrack.Forced = (strValue = "1")
-                    Case "Pixel width" : oTrack.Pixel = New Size(CInt(strValue), oTrack.Pixel.Height)
-                    Case "Pixel height" : oTrack.Pixel = New Size(oTrack.Pixel.Width, CInt(strValue))
-                    Case "Attached"
-                        ' mkvpropedit numbers the attachments from 1 in the order of the file.
-                        mInfo.Attachments.Add(New CImage With {.TrackId = mInfo.Attachments.Count + 1})
-                End Select
-            Catch ex As Exception
-                ' An entry outside a track of a known type, such as a chapter's name, is skipped.
-            End Try
+            ' A new track, or a new element of the segment (Tags, Chapters …), ends the last track,
+            ' so the names in the tags are not taken for a track's.
+            If strName = "Track" OrElse strLine.StartsWith("|+") Then
+                AddTrack(mInfo, dicTrack)
+                dicTrack = If(strName = "Track", New Dictionary(Of String, String), Nothing)
+            ElseIf dicTrack IsNot Nothing Then
+                If Not dicTrack.ContainsKey(strName) Then dicTrack.Add(strName, strValue)
+            ElseIf strName = "Duration" Then
+                ' "00:16:58.260000000": TimeSpan takes at most seven decimals.
+                mInfo.Duration = TimeSpan.Parse(strValue.Substring(0, Math.Min(strValue.Length, 16)), CultureInfo.InvariantCulture).TotalSeconds
+            ElseIf strName = "Attached" Then
+                ' mkvpropedit numbers the attachments from 1 in the order of the file.
+                mInfo.Attachments.Add(New CImage With {.TrackId = mInfo.Attachments.Count + 1})
+            End If
         Next
+        AddTrack(mInfo, dicTrack)
         Return mInfo
     End Function
+
+    ''' <summary>
+    ''' mkvinfo leaves out what has the Matroska default: language "eng", one channel, no forced
+    ''' flag.
+    ''' </summary>
+    Private Sub AddTrack(mInfo As CMediaInfo, dicTrack As Dictionary(Of String, String))
+        If dicTrack Is Nothing OrElse Not dicTrack.ContainsKey("Track type") Then Exit Sub
+        Dim Wert = Function(strName As String, strDefault As String) If(dicTrack.ContainsKey(strName), dicTrack(strName), strDefault)
+        Dim iTrackId As Integer = CInt(Regex.Match(Wert("Track number", ""), "mkvextract: (\d+)").Groups(1).Value)
+
+        Select Case dicTrack("Track type")
+            Case "video"
+                mInfo.Video.Add(New CVideo With {.TrackId = iTrackId, .Pixel = New Size(CInt(Wert("Pixel width", "0")), CInt(Wert("Pixel height", "0")))})
+            Case "audio"
+                mInfo.Audio.Add(New CAudio With {.TrackId = iTrackId, .Language = Wert("Language", "eng"), .Name = Wert("Name", ""), .CodecId = Wert("Codec ID", ""),
+                                .Channel = CInt(Wert("Channels", "1")), .SampleFreq = Double.Parse(Wert("Sampling frequency", "0"), CultureInfo.InvariantCulture)})
+            Case "subtitles"
+                mInfo.Subtitles.Add(New CSubtitles With {.TrackId = iTrackId, .Language = Wert("Language", "eng"), .Name = Wert("Name", ""), .CodecId = Wert("Codec ID", ""),
+                                    .Forced = (Wert("""Forced display"" flag", "0") = "1")})
+        End Select
+    End Sub
 
     ''' <summary>
     ''' Reads the file anew, so the entry describes it as it is now, and puts that entry in place of

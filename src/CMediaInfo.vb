@@ -1,5 +1,5 @@
 ''' <summary>
-''' What mkvinfo tells of one file. Duration is in seconds; the track lists are never Nothing.
+''' What mkvinfo tells of one file. Duration is in seconds; the lists are never Nothing.
 ''' </summary>
 Public Class CMediaInfo
     Public Property Folder As String = ""
@@ -21,22 +21,21 @@ Public Class CVideo
 End Class
 
 ''' <summary>
-''' Language is the ISO 639-2 code; mkvinfo prints none for "eng", the Matroska default. Channel
-''' is likewise printed only when it is not 1.
+''' Language is the ISO 639-2 code.
 ''' </summary>
 Public Class CAudio
     Public Property TrackId As Integer
-    Public Property Language As String = "eng"
-    Public Property Name As String = ""
-    Public Property CodecId As String = ""
-    Public Property Channel As Integer = 1
-    Public Property SampleFreq As Double = 0
+    Public Property Language As String
+    Public Property Name As String
+    Public Property CodecId As String
+    Public Property Channel As Integer
+    Public Property SampleFreq As Double
 End Class
 
 Public Class CSubtitles
     Public Property TrackId As Integer
-    Public Property Language As String = "eng"
-    Public Property Name As String = ""
-    Public Property CodecId As String = ""
-    Public Property Forced As Boolean = False
+    Public Property Language As String
+    Public Property Name As String
+    Public Property CodecId As String
+    Public Property Forced As Boolean
 End Class

@@ -22,7 +22,7 @@ Public Class frmAudioConversion
             tbDescription.Text = tmpProfile.Description
             tbCommandline.Text = tmpProfile.Arguments
             tbOutputfile.Text = tmpProfile.Outputfile
-            cbProgram.Text = tmpProfile.Filename
+            cbProgram.Text = IO.Path.GetFileName(tmpProfile.Filename)
         Else
             tbProfilename.Text = ""
             tbDescription.Text = ""

@@ -61,6 +61,7 @@ Partial Public Class frmMain
     Private Sub btConversion_Edit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btConversion_Edit.Click
         frmAudioConversion.Profile = GetAudioConversion_File(cbConversion_Profile.Text)
         frmAudioConversion.ShowDialog()
+        Lese_Profile(cbConversion_Profile)
     End Sub
 
     Private Sub btConversion_Delete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btConversion_Delete.Click

@@ -1,0 +1,127 @@
+Imports MKV_Optimizer_v3
+
+Public Class ConversionTests
+    Private Const ShippedProfile As String = "AC3 (640 kbit/s)"
+
+    <Fact>
+    Public Sub Convert_WithShippedProfile_ReencodesAudio_AddsStatistics_KeepsNameAndDates()
+        Dim strFolder As String = NewFolder()
+        Dim strFile As String = MakeMkv(strFolder, "film.mkv")
+        Dim datOld As New Date(2001, 2, 3, 4, 5, 6)
+        File.SetLastWriteTime(strFile, datOld)
+        Dim frm As frmMain = StartMain()
+        frm.btConversion.PerformClick()
+        frm.cbConversion_Profile.Text = ShippedProfile
+        Assert.StartsWith("Re-encodes every audio track to AC3", frm.lbConversion_Description.Text)
+        frm.tbConversion_Folder.Text = strFolder
+        frm.btConversion_Search.PerformClick()
+        Dim itm As ListViewItem = frm.lvConversion_MKV.Items.Cast(Of ListViewItem).Single
+        Assert.Equal("0 - 320 x 240", itm.SubItems(1).Text)
+        Assert.StartsWith("1 - ger (A_AAC, 1, 44.1 KHz),  2 - eng (A_AAC, 1, 44.1 KHz)", itm.SubItems(2).Text)
+        itm.Checked = True
+        frm.btConversion_Convert.PerformClick()
+        frm.Close()
+
+        Assert.Equal({strFile}, Directory.GetFiles(strFolder))
+        Dim mInfo As CMediaInfo = New CMedia With {.MkvPfad = Stubs}.GetMediaInfo(strFile)
+        Assert.Equal({"A_AC3", "A_AC3", "A_AC3"}, mInfo.Audio.Select(Function(a) a.CodecId))
+        Assert.Equal(2, mInfo.Subtitles.Count)
+        Assert.Contains("NUMBER_OF_BYTES", RunTool("/usr/bin/mkvextract", """" & strFile & """ tags /dev/stdout"))
+        Assert.Equal(datOld, File.GetLastWriteTime(strFile))
+    End Sub
+
+    <Fact>
+    Public Sub ProfileDialog_AddEditDelete_AndPlaceholdersGoToTheCaret()
+        Dim strFolder As String = NewFolder()
+        MakeMkv(strFolder, "film.mkv")
+        Dim frm As frmMain = StartMain()
+        frm.btConversion.PerformClick()
+        ' The profile buttons are enabled once a search has found files.
+        frm.tbConversion_Folder.Text = strFolder
+        frm.btConversion_Search.PerformClick()
+        Dim insert = Sub(cm As ContextMenuStrip, mi As ToolStripItem) Raise(cm, "OnItemClicked", New ToolStripItemClickedEventArgs(mi))
+        AnswerDialog(Sub() frm.btConversion_Add.PerformClick(),
+                     Sub(f)
+                         Dim dlg = DirectCast(f, frmAudioConversion)
+                         dlg.tbProfilename.Text = "Test MP3"
+                         dlg.tbDescription.Text = "first"
+                         dlg.tbCommandline.Text = "-y -i  -c:a libmp3lame"
+                         dlg.tbCommandline.SelectionStart = 6
+                         insert(dlg.cmCLI, dlg.miCLI_Source)
+                         dlg.tbOutputfile.Text = "-mp3"
+                         dlg.tbOutputfile.SelectionStart = 0
+                         insert(dlg.cmOutput, dlg.miOutput_Filename)
+                         insert(dlg.cmOutput, dlg.miOutput_Extension)
+                         dlg.btOK.PerformClick()
+                         ' The dialog is kept for the next call; the edit must load its fields anew.
+                         dlg.tbCommandline.Text = ""
+                     End Sub)
+        Assert.Contains("Test MP3", frm.cbConversion_Profile.Items.Cast(Of String))
+        Dim strProfile As String = GetAudioConversion_File("Test MP3")
+        Dim ac As Audioconversion = GetAudioConversion_Lang(strProfile)
+        Assert.Equal("-y -i {source} -c:a libmp3lame", ac.Arguments)
+        Assert.Equal("{filename}{fileextension}-mp3", ac.Outputfile)
+        ' The list has found ffmpeg.exe through the FFmpeg folder.
+        Assert.Equal(Path.Combine(Stubs, "ffmpeg.exe"), ac.Filename)
+
+        frm.cbConversion_Profile.Text = "Test MP3"
+        Dim strShown As String = ""
+        AnswerDialog(Sub() frm.btConversion_Edit.PerformClick(),
+                     Sub(f)
+                         Dim dlg = DirectCast(f, frmAudioConversion)
+                         strShown = dlg.tbCommandline.Text
+                         dlg.tbDescription.Text = "second"
+                         dlg.btOK.PerformClick()
+                     End Sub)
+        Assert.Equal("-y -i {source} -c:a libmp3lame", strShown)
+        ' The edit keeps the program, so the profile stays in the list.
+        Assert.Contains("Test MP3", frm.cbConversion_Profile.Items.Cast(Of String))
+        Assert.Equal(Path.Combine(Stubs, "ffmpeg.exe"), GetAudioConversion("Test MP3").Filename)
+        frm.cbConversion_Profile.Text = "Test MP3"
+        Assert.Equal("second", frm.lbConversion_Description.Text)
+
+        Silent = False
+        Assert.Equal("Question", AnswerDialog(Sub() frm.btConversion_Delete.PerformClick()))
+        Silent = True
+        Assert.DoesNotContain("Test MP3", frm.cbConversion_Profile.Items.Cast(Of String))
+        Assert.False(File.Exists(strProfile))
+        frm.Close()
+    End Sub
+
+    ''' <summary>
+    ''' The output file is named after the profile's placeholders, with ".new" before the extension
+    ''' when that gives the source's own name; the new file then takes the source's name.
+    ''' </summary>
+    <Theory>
+    <InlineData("{filename}.ac3{fileextension}", "film.ac3.mkv")>
+    <InlineData("{file}", "film.new.mkv")>
+    Public Sub Convert_NamesTheOutputAfterTheProfile(strOutputfile As String, strExpected As String)
+        ' An ffmpeg.exe that writes down the arguments it was given before it runs.
+        Dim strTools As String = NewFolder()
+        Dim strProgram As String = Path.Combine(strTools, "ffmpeg.exe")
+        File.WriteAllText(strProgram, "#!/bin/sh" & vbLf & "printf '%s\n' ""$@"" > """ & strProgram & ".txt""" & vbLf & "exec /usr/bin/ffmpeg ""$@""" & vbLf)
+        RunTool("/bin/chmod", "+x """ & strProgram & """")
+        Dim strFolder As String = NewFolder()
+        Dim strFile As String = MakeMkv(strFolder, "film.mkv")
+        Dim frm As frmMain = StartMain()
+        Dim strProfile As String = Path.Combine(Ordner.Profiles, "Name test.audio.xml")
+        Try
+            SetAudioConversion_Lang(strProfile, New Audioconversion With {.Name = "Name test", .Description = "test", .Filename = strProgram,
+                                    .Outputfile = strOutputfile, .Arguments = "-y -i {source} -map 0 -c copy -c:a ac3 {outputfile}"})
+            Lese_Profile(frm.cbConversion_Profile)
+            frm.btConversion.PerformClick()
+            frm.tbConversion_Folder.Text = strFolder
+            frm.btConversion_Search.PerformClick()
+            frm.cbConversion_Profile.Text = "Name test"
+            frm.lvConversion_MKV.Items(0).Checked = True
+            frm.btConversion_Convert.PerformClick()
+        Finally
+            frm.Close()
+            File.Delete(strProfile)
+        End Try
+
+        Assert.Equal(Path.Combine(strFolder, strExpected), File.ReadAllLines(strProgram & ".txt").Last)
+        Assert.Equal({strFile}, Directory.GetFiles(strFolder))
+        Assert.Contains("audio ger default", Tracks(strFile))
+    End Sub
+End Class
