@@ -1,5 +1,6 @@
 ''' <summary>
-''' All four paths stay empty until SetVars runs. Profiles, Languages and Logging are created under Main.
+''' All four paths stay empty until SetVars runs. Profiles, Languages and Logging are created under
+''' Main.
 ''' </summary>
 Public Class cOrdner
   Property Main As String = ""

@@ -112,7 +112,6 @@ Module Harness
     ''' </summary>
     Public Function AnswerDialog(action As Action, Optional answer As Action(Of Form) = Nothing) As String
         Dim strTitle As String = ""
-        Dim owner As Form = Form.ActiveForm
         Dim tm As New Timer With {.Interval = 50}
         AddHandler tm.Tick, Sub()
                                 For Each frm As Form In Application.OpenForms
