@@ -278,7 +278,7 @@ Partial Public Class frmMain
                 If Not loTracks(loCounter) = loCounter Then bolTrackOrderCorrect = False
             Next
 
-            If bolTrackOrderCorrect Then strTrackOrder = ""
+            If bolTrackOrderCorrect Or Not cbSettings_ReOrderTrackID.Checked Then strTrackOrder = ""
 
             ' A track is kept when its language code appears anywhere in this text. With
             ' OnlyTracks set, only the settings list counts.
@@ -519,9 +519,9 @@ Partial Public Class frmMain
                 If File.Exists(strFilenameOutput) Then strFilenameInput = strFilenameOutput
                 Status("MKVPropEdit: '" & Path.GetFileNameWithoutExtension(strFilenameInput) & "' ...")
 
-                ' Only when mkvmerge did not run for dropped tracks. In that case the undefined
-                ' languages are written in place by mkvpropedit.
-                If bolHasUndefindTrack AndAlso Not bolInclAudioStream AndAlso Not bolInclSubStream Then
+                ' Only when mkvmerge did not run for dropped tracks or a new order. In that case the
+                ' undefined languages are written in place by mkvpropedit.
+                If bolHasUndefindTrack AndAlso Not bolInclAudioStream AndAlso Not bolInclSubStream AndAlso strTrackOrder = "" Then
                     strMkvmerge = "|" & strFilenameInput & "| "
 
                     ' Drops the " --language " prefix added above. Trim removes the leftover
@@ -529,7 +529,7 @@ Partial Public Class frmMain
                     strTrackLanguage = strTrackLanguage.Substring(11).Trim
 
                     Dim strValue() As String = strTrackLanguage.Split(",")
-                    strMkvmerge = strValue.Aggregate(strMkvmerge, Function(current, strSeg) current & " --edit track:a" & strSeg.Split(":")(0) & " --set language=" & strSeg.Split(":")(1))
+                    strMkvmerge = strValue.Aggregate(strMkvmerge, Function(current, strSeg) current & " --edit track:" & (CInt(strSeg.Split(":")(0)) + 1) & " --set language=" & strSeg.Split(":")(1))
 
                     Dim proOptimize2 As New Process
                     proOptimize2.StartInfo.UseShellExecute = False
@@ -562,7 +562,7 @@ Partial Public Class frmMain
                     strMkvmerge = "|" & strFilenameInput & "|"
 
                     For Each loTrack In loMediaInfo.Audio
-                        strMkvmerge &= " --edit track:a" & loTrack.TrackId & " --set flag-default=" & IIf(strCheck_Audio.ToLower.StartsWith(loTrack.Language.ToLower), "1", "0").ToString
+                        strMkvmerge &= " --edit track:" & (loTrack.TrackId + 1) & " --set flag-default=" & IIf(strCheck_Audio.ToLower.StartsWith(loTrack.Language.ToLower), "1", "0").ToString
                     Next
 
                     Dim proOptimize3 As New Process

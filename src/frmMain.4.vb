@@ -128,12 +128,15 @@ Partial Public Class frmMain
 
     Private Sub RefreshMediaList_Conversation()
         lvConversion_MKV.Items.Clear()
+        ' The list sorts on every Add with the shared sorter, whose column may be one the Optimize
+        ' list has and this list lacks.
+        If lvwColumnSorter.SortColumn >= lvConversion_MKV.Columns.Count Then lvwColumnSorter.SortColumn = 0
 
         If loMediaInfos.Count > 0 Then
             For Each MKVInfo As CMediaInfo In loMediaInfos
                 Dim itmMKV As ListViewItem
 
-                itmMKV = lvConversion_MKV.Items.Add(MKVInfo.Filename)
+                itmMKV = New ListViewItem(MKVInfo.Filename)
                 ' The full path kept in Tag is the source path used by the conversion.
                 itmMKV.Tag = IO.Path.Combine(MKVInfo.Folder, MKVInfo.Filename)
                 ' Two empty subitems make indices 1 (video) and 2 (audio) exist before text is
@@ -155,6 +158,8 @@ Partial Public Class frmMain
                     itmMKV.SubItems(2).Text += String.Format("{0} - {1} ({2}, {3}, {4} KHz),  ", Audio.TrackId, Audio.Language, Audio.CodecId, Audio.Channel, (Audio.SampleFreq / 1000).ToString("0.0"))
                 Next
                 itmMKV.SubItems(2).Text = itmMKV.SubItems(2).Text.Trim().TrimEnd(","c)
+                ' Added only now, so the sort finds every subitem filled.
+                lvConversion_MKV.Items.Add(itmMKV)
             Next
         End If
 

@@ -54,6 +54,8 @@ Partial Public Class frmMain
         ' The tab is found by name. The button's name loses its two-letter prefix and gets "tp" in
         ' front, so btOptimize opens tpOptimize. Renaming a navigation button or its tab page
         ' without the other breaks this lookup. The sender must be a Button, or the cast throws.
+        ' A page removed from tcMain (no profile, or a run going on) is not opened.
+        If tcMain.TabPages.ContainsKey("tp" + CType(btSender, Button).Name.Substring(2)) = False Then Exit Sub
         tcMain.SelectTab("tp" + CType(btSender, Button).Name.Substring(2))
         ' The selection marker is moved and sized to cover the clicked button, so it always lines
         ' up with the tab that was just opened.

@@ -111,16 +111,16 @@ Module mAudioConversion
         Next
 
         ' Example: culture "de" with only <Name lang="en">AAC</Name> adds <Name
-        ' lang="de">AAC</Name>. Without an English entry, the new element is empty.
+        ' lang="de">AAC</Name>. Without an English entry, AddNode adds no element.
         If boLang_Name Then
             Dim xButton As XmlNode = AddNode(xDoc.SelectSingleNode("Audioconversion"), "Name", sacName)
-            xButton.InnerText = sacName
+            If xButton IsNot Nothing Then xButton.InnerText = sacName
             AddAttribute(xButton, "lang", Globalization.CultureInfo.CurrentCulture.TwoLetterISOLanguageName.ToLower, True)
         End If
 
         If boLang_Description Then
             Dim xButton As XmlNode = AddNode(xDoc.SelectSingleNode("Audioconversion"), "Description", sacDescription)
-            xButton.InnerText = sacDescription
+            If xButton IsNot Nothing Then xButton.InnerText = sacDescription
             AddAttribute(xButton, "lang", Globalization.CultureInfo.CurrentCulture.TwoLetterISOLanguageName.ToLower, True)
         End If
 

@@ -88,6 +88,64 @@ Public Class ConversionTests
         frm.Close()
     End Sub
 
+    <Fact>
+    Public Sub ProfileDialog_EmptyDescription_InAnotherLanguage_IsListed()
+        Dim strFolder As String = NewFolder()
+        MakeMkv(strFolder, "film.mkv")
+        Dim ciOld As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Dim frm As frmMain = StartMain()
+        Dim exOK As Exception = Nothing
+        Try
+            frm.btConversion.PerformClick()
+            frm.tbConversion_Folder.Text = strFolder
+            frm.btConversion_Search.PerformClick()
+            AnswerDialog(Sub() frm.btConversion_Add.PerformClick(),
+                         Sub(f)
+                             Dim dlg = DirectCast(f, frmAudioConversion)
+                             dlg.tbProfilename.Text = "Ohne Text"
+                             dlg.tbCommandline.Text = "-y -i {source} -c:a ac3 {outputfile}"
+                             dlg.tbOutputfile.Text = "{file}"
+                             Try
+                                 dlg.btOK.PerformClick()
+                             Catch ex As Exception
+                                 exOK = ex
+                                 dlg.Close()
+                             End Try
+                         End Sub)
+            Assert.Null(exOK)
+            ' As the next start reads the profiles.
+            Lese_Profile(frm.cbConversion_Profile)
+            Assert.Contains("Ohne Text", frm.cbConversion_Profile.Items.Cast(Of String))
+        Finally
+            frm.Close()
+            File.Delete(Path.Combine(Ordner.Profiles, "Ohne Text.audio.xml"))
+            Threading.Thread.CurrentThread.CurrentCulture = ciOld
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Search_AfterColumnSorts_ListsEveryFile()
+        Dim strFolder As String = NewFolder()
+        MakeMkv(strFolder, "a.mkv")
+        MakeMkv(strFolder, "b.mkv")
+        Dim frm As frmMain = StartMain()
+        Dim listed = Function() String.Join(",", frm.lvConversion_MKV.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).OrderBy(Function(t) t))
+        frm.tbOptimize_Folder.Text = strFolder
+        frm.btOptimize_Search.PerformClick()
+        ' The Subtitles column, which the Convert list does not have.
+        Raise(frm.lvOptimize_MKV, "OnColumnClick", New ColumnClickEventArgs(4))
+        frm.btConversion.PerformClick()
+        frm.tbConversion_Folder.Text = strFolder
+        frm.btConversion_Search.PerformClick()
+        Assert.Equal("a.mkv,b.mkv", listed())
+        ' The Video column, which a new item has only once it is filled.
+        Raise(frm.lvConversion_MKV, "OnColumnClick", New ColumnClickEventArgs(1))
+        frm.btConversion_Search.PerformClick()
+        Assert.Equal("a.mkv,b.mkv", listed())
+        frm.Close()
+    End Sub
+
     ''' <summary>
     ''' The output file is named after the profile's placeholders, with ".new" before the extension
     ''' when that gives the source's own name; the new file then takes the source's name.

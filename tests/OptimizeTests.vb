@@ -112,6 +112,32 @@ Public Class OptimizeConvertTests
         Assert.True(File.Exists(strFile & ".bak"))
     End Sub
 
+    ''' <summary>
+    ''' Nothing is dropped, so mkvpropedit sets the und languages and the default flag on the file
+    ''' itself; its track:N counts all tracks from 1. The files are made from MakeMkv's with these
+    ''' mkvmerge options: video, audio eng, audio und, subtitles und; two video tracks, audio eng
+    ''' and fre (default); subtitles before audio, with "Reorder TrackIds" unticked.
+    ''' </summary>
+    <Theory>
+    <InlineData("-a 2,3 -s 5 --language 5:und", True, "video und|audio eng default|audio ita|subtitles ita default")>
+    <InlineData("-A -S -M {1} -S -M -a 2,3 --language 3:fre --default-track-flag 2:0 --default-track-flag 3:1", True, "video und|video und|audio eng default|audio fre")>
+    <InlineData("--track-order 0:0,0:4,0:5,0:1,0:2,0:3", False, "video und|subtitles ger default forced|subtitles eng default|audio ger default|audio eng|audio ita")>
+    Public Sub Convert_NothingDropped_EditsTheTracksTheIdsName(strMake As String, bolReorder As Boolean, strExpected As String)
+        Dim strSource As String = MakeMkv(NewFolder(), "film.mkv")
+        Dim strFolder As String = NewFolder()
+        Dim strFile As String = Path.Combine(strFolder, "film.mkv")
+        RunTool("/usr/bin/mkvmerge", String.Format("-q -o ""{0}"" " & strMake & " ""{1}""", strFile, strSource))
+        Dim frm As frmMain = StartMain(Sub(s)
+                                           s.Default_UND_value = "ita"
+                                           s.Reorder_TrackID = bolReorder
+                                       End Sub)
+        SearchAndTick(frm, strFolder)
+        frm.btOptimize_Convert.PerformClick()
+        frm.Close()
+
+        Assert.Equal(strExpected, String.Join("|", Tracks(strFile)))
+    End Sub
+
     <Fact>
     Public Sub Cancel_StopsTheRun_AndLeavesTheFilesAsTheyWere()
         Dim strFolder As String = NewFolder()

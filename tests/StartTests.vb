@@ -26,6 +26,37 @@ Public Class StartTests
         Assert.Same(frm.tpOptimize, frm.tcMain.SelectedTab)
         frm.Close()
     End Sub
+
+    <Fact>
+    Public Sub Navigation_ToAPageRemovedDuringARemux_OpensNothing_AndTheRemuxEnds()
+        Dim strFolder As String = NewFolder()
+        Dim strFile As String = MakeMkv(strFolder, "film.mkv")
+        Dim frm As frmMain = StartMain()
+        SearchAndTick(frm, strFolder)
+        frm.tbOptimize_Audio.Text = "ger"
+        Dim bolPageThere As Boolean = True
+        Dim exClick As Exception = Nothing
+        Dim tm As New Timer With {.Interval = 1}
+        AddHandler tm.Tick, Sub()
+                                tm.Stop()
+                                bolPageThere = frm.tcMain.TabPages.Contains(frm.tpSettings)
+                                Try
+                                    frm.btSettings.PerformClick()
+                                Catch ex As Exception
+                                    exClick = ex
+                                End Try
+                            End Sub
+        tm.Start()
+        frm.btOptimize_Convert.PerformClick()
+
+        Assert.False(bolPageThere)
+        Assert.Null(exClick)
+        Assert.Equal({strFile, strFile & ".bak"}, Directory.GetFiles(strFolder).OrderBy(Function(f) f))
+        Assert.Equal(1, Tracks(strFile).Count(Function(t) t.StartsWith("audio")))
+        frm.btSettings.PerformClick()
+        Assert.Same(frm.tpSettings, frm.tcMain.SelectedTab)
+        frm.Close()
+    End Sub
 End Class
 
 Public Class MediaTests
