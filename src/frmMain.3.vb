@@ -376,9 +376,9 @@ Partial Public Class frmMain
             If loMediaInfo.Subtitles.Count = intTracksSubImt Then bolInclSubStream = False
 
             ' Stays empty when no undefined track was kept. In that case no --language option is
-            ' added.
+            ' added. mkvmerge takes one TID:language per --language, so each gets its own.
             If Not strTrackLanguage = "" Then strTrackLanguage = " --language " & strTrackLanguage.TrimEnd(",")
-            strMkvmerge &= strMediaSubs & " " & strMediaAudio & strTrackLanguage & strTrackOrder & " --ui-language en |" & strFilenameInput & "|"
+            strMkvmerge &= strMediaSubs & " " & strMediaAudio & strTrackLanguage.Replace(",", " --language ") & strTrackOrder & " --ui-language en |" & strFilenameInput & "|"
 
             lvItem.Selected = True
             lvItem.EnsureVisible()

@@ -112,6 +112,35 @@ Public Class OptimizeConvertTests
         Assert.True(File.Exists(strFile & ".bak"))
     End Sub
 
+    ''' <summary>MakeMkv's film, written again by mkvmerge with these options as strFolder/film.mkv.</summary>
+    Private Function RemakeMkv(strFolder As String, strMake As String) As String
+        Dim strFile As String = Path.Combine(strFolder, "film.mkv")
+        RunTool("/usr/bin/mkvmerge", String.Format("-q -o ""{0}"" " & strMake & " ""{1}""", strFile, MakeMkv(NewFolder(), "film.mkv")))
+        Return strFile
+    End Function
+
+    ''' <summary>
+    ''' The French subtitle is dropped, so mkvmerge remuxes the file and sets the languages of both
+    ''' kept und tracks itself.
+    ''' </summary>
+    <Fact>
+    Public Sub Convert_TwoUndTracksKept_MkvmergeSetsEachLanguage()
+        Dim strFolder As String = NewFolder()
+        Dim strFile As String = RemakeMkv(strFolder, "-a 2,3 --language 4:und --forced-display-flag 4:0 --default-track-flag 4:0 --language 5:fre")
+        Dim frm As frmMain = StartMain(Sub(s)
+                                           s.Default_UND_value = "ita"
+                                           s.Keep_Language_Audio = "eng, und"
+                                           s.Keep_Language_Subtitle = "und"
+                                           s.Keep_Language_Only = True
+                                       End Sub)
+        SearchAndTick(frm, strFolder)
+        frm.btOptimize_Convert.PerformClick()
+        frm.Close()
+
+        Assert.Equal("video und|audio eng default|audio ita|subtitles ita", String.Join("|", Tracks(strFile)))
+        Assert.True(File.Exists(strFile & ".bak"))
+    End Sub
+
     ''' <summary>
     ''' Nothing is dropped, so mkvpropedit sets the und languages and the default flag on the file
     ''' itself; its track:N counts all tracks from 1. The files are made from MakeMkv's with these
@@ -123,10 +152,8 @@ Public Class OptimizeConvertTests
     <InlineData("-A -S -M {1} -S -M -a 2,3 --language 3:fre --default-track-flag 2:0 --default-track-flag 3:1", True, "video und|video und|audio eng default|audio fre")>
     <InlineData("--track-order 0:0,0:4,0:5,0:1,0:2,0:3", False, "video und|subtitles ger default forced|subtitles eng default|audio ger default|audio eng|audio ita")>
     Public Sub Convert_NothingDropped_EditsTheTracksTheIdsName(strMake As String, bolReorder As Boolean, strExpected As String)
-        Dim strSource As String = MakeMkv(NewFolder(), "film.mkv")
         Dim strFolder As String = NewFolder()
-        Dim strFile As String = Path.Combine(strFolder, "film.mkv")
-        RunTool("/usr/bin/mkvmerge", String.Format("-q -o ""{0}"" " & strMake & " ""{1}""", strFile, strSource))
+        Dim strFile As String = RemakeMkv(strFolder, strMake)
         Dim frm As frmMain = StartMain(Sub(s)
                                            s.Default_UND_value = "ita"
                                            s.Reorder_TrackID = bolReorder
