@@ -109,8 +109,9 @@ Module mLanguage
         Dim lsc As New List(Of String)
 
         If IsNothing(Components) Then Return lsc
-        ' Every entry in the collection is cast to Control.
-        For Each ctrl As Control In Components
+        ' Only the controls among the components (the context menus) are read; a timer or tool
+        ' tip is passed over.
+        For Each ctrl As Control In Components.OfType(Of Control)()
             If Not TagContains(ctrl, "IGNORE_LANGUAGE") Then
                 Select Case True
                     Case TypeOf ctrl Is ContextMenuStrip
@@ -156,7 +157,7 @@ Module mLanguage
                         ' Example: {"Low", "High"} has 15 characters. Substring(2, 11) gives Low",
                         ' "High, which becomes Low|High, giving two items.
                         strAttribut = strAttribut.Substring(2, strAttribut.Length - 4).Replace(""", """, "|")
-                        Dim s() As String = strAttribut.Split("|"c)
+                        Dim s() As String = strAttribut.Split(New Char() {"|"c}, StringSplitOptions.RemoveEmptyEntries)
                         For Each item As String In s
                             CType(ctrl, ComboBox).Items.Add(item)
                         Next
@@ -167,7 +168,7 @@ Module mLanguage
 
     Private Sub Set_Components(ByVal xmlDoc As XmlDocument, ByVal Components As ComponentCollection, ByVal strParentName As String)
         If IsNothing(Components) = False Then
-            For Each ctrl As Control In Components
+            For Each ctrl As Control In Components.OfType(Of Control)()
                 If Not TagContains(ctrl, "IGNORE_LANGUAGE") Then
                     Dim ndItem As XmlNode = Nothing
                     Select Case True

@@ -487,9 +487,9 @@ Partial Public Class frmMain
 
     Private Sub cmLV_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles cmLV.ItemClicked
         If e.ClickedItem.Name = miOptimize_OpenFilePath.Name Then
-            ' The path is taken from the first selected item's Tag (the full file name), and
-            ' quotes keep paths with spaces intact.
-            Process.Start("explorer.exe", """" & Path.GetDirectoryName(lvOptimize_MKV.SelectedItems(0).Tag.ToString) & """")
+            ' The path is taken from the first selected item's Tag (the full file name) in the list
+            ' that opened the menu, and quotes keep paths with spaces intact.
+            Process.Start("explorer.exe", """" & Path.GetDirectoryName(DirectCast(cmLV.SourceControl, ListView).SelectedItems(0).Tag.ToString) & """")
             Exit Sub
         End If
         ' The menu acts on whichever list view opened it.
@@ -537,13 +537,14 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub btOptimize_Folder_Click(sender As Object, e As EventArgs) Handles btOptimize_Folder.Click
-        Dim fbd As New FolderBrowserDialog
-        fbd.Description = Lang.Select_Search_Folder
-        fbd.ShowNewFolderButton = False
-        If Directory.Exists(tbOptimize_Folder.Text) Then fbd.SelectedPath = tbOptimize_Folder.Text
-        If fbd.ShowDialog = Windows.Forms.DialogResult.OK Then
-            tbOptimize_Folder.Text = fbd.SelectedPath
-        End If
+        Using fbd As New FolderBrowserDialog
+            fbd.Description = Lang.Select_Search_Folder
+            fbd.ShowNewFolderButton = False
+            If Directory.Exists(tbOptimize_Folder.Text) Then fbd.SelectedPath = tbOptimize_Folder.Text
+            If fbd.ShowDialog = Windows.Forms.DialogResult.OK Then
+                tbOptimize_Folder.Text = fbd.SelectedPath
+            End If
+        End Using
     End Sub
 #End Region
 End Class

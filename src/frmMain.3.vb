@@ -133,7 +133,8 @@ Partial Public Class frmMain
 
         If rbSettings_NewFolder.Checked Then
             If Settings.nf_Save_Remuxed_Files_in = "" Or Not Directory.Exists(Settings.nf_Save_Remuxed_Files_in) Then
-                Dim fsFile As New FolderBrowserDialog With {.Description = Lang.Select_Search_Folder} : fsFile.ShowDialog()
+                ' A cancelled dialog stops the run before any file is touched.
+                Dim fsFile As New FolderBrowserDialog With {.Description = Lang.Select_Search_Folder} : If fsFile.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
                 strNewMkvFolder = fsFile.SelectedPath
             Else
                 strNewMkvFolder = Settings.nf_Save_Remuxed_Files_in
@@ -308,7 +309,7 @@ Partial Public Class frmMain
 #End Region
                     Case 1
 #Region "Audio: TrackID"
-                        If strShowTrackIds_Audio.Contains(loTrack.TrackId.ToString) Then
+                        If ("," & strShowTrackIds_Audio).Contains("," & loTrack.TrackId.ToString & ",") Then
                             strMediaAudio &= loTrack.TrackId & ","
                             intTracksAudioImt += 1
                             If loTrack.Language.ToLower = "und" Then
@@ -321,6 +322,8 @@ Partial Public Class frmMain
                 End Select
             Next
             strMediaAudio = strMediaAudio.TrimEnd(",")
+            ' When no audio track is kept, "-a" alone becomes "-A", as for the subtitles below.
+            If strMediaAudio.Trim = "-a" Then strMediaAudio = "-A"
             ' False when every audio track is kept, meaning mkvmerge has no audio to drop.
             If loMediaInfo.Audio.Count = intTracksAudioImt Then bolInclAudioStream = False
 
@@ -357,7 +360,7 @@ Partial Public Class frmMain
 #End Region
                     Case 1
 #Region "Sub: TrackID"
-                        If Not strShowTrackIds_Sub.Contains(loTrack.TrackId.ToString) And Not bolKeepForcedSub Then Continue For
+                        If Not ("," & strShowTrackIds_Sub).Contains("," & loTrack.TrackId.ToString & ",") And Not bolKeepForcedSub Then Continue For
                         strMediaSubs &= loTrack.TrackId & ","
                         intTracksSubImt += 1
                         If loTrack.Language.ToLower = "und" Then
@@ -510,6 +513,7 @@ Partial Public Class frmMain
                 End If
 #End Region
             End If
+            proOptimize.Dispose()
 #End Region
 
 #Region "#Optimize: Change Track-Language"
@@ -539,19 +543,21 @@ Partial Public Class frmMain
                     proOptimize2.StartInfo.WorkingDirectory = Application.StartupPath
                     proOptimize2.StartInfo.FileName = Path.Combine(_media.MkvPfad, "mkvpropedit.exe")
                     proOptimize2.StartInfo.Arguments = strMkvmerge.Replace("|", """")
+                    ' A program that cannot start is passed over, with no loop to wait for it.
                     Try
                         proOptimize2.Start()
+
+                        Do
+                            If proOptimize2.HasExited Then
+                                Exit Do
+                            End If
+
+                            Threading.Thread.Sleep(50)
+                            Application.DoEvents()
+                        Loop
                     Catch
                     End Try
-
-                    Do
-                        If proOptimize2.HasExited Then
-                            Exit Do
-                        End If
-
-                        Threading.Thread.Sleep(50)
-                        Application.DoEvents()
-                    Loop
+                    proOptimize2.Dispose()
                 End If
 
                 ' Only the language at the start of strCheck_Audio becomes default. With "ger,
@@ -575,10 +581,10 @@ Partial Public Class frmMain
                     proOptimize3.StartInfo.Arguments = strMkvmerge.Replace("|", """")
                     Try
                         proOptimize3.Start()
+                        proOptimize3.WaitForExit()
                     Catch
                     End Try
-
-                    proOptimize3.WaitForExit()
+                    proOptimize3.Dispose()
                 End If
 
                 ' Both mkvpropedit runs write to strFilenameInput, so its dates are restored again
@@ -613,11 +619,11 @@ Partial Public Class frmMain
         Next
         If _hasDone_Decrease_HD_Space = True Then
             ' An unchanged count of red items means no skipped file fit this time, so the user is
-            ' told. Otherwise the method calls itself for the remaining items, and this repeats
-            ' until a pass frees nothing.
+            ' told. Otherwise, unless the run was cancelled, the method calls itself for the
+            ' remaining items, and this repeats until a pass frees nothing.
             If intFehleranzeige = intFehleranzeige2 Then
                 MsgHinweis(Lang.DriveSpace_Insufficient)
-            Else
+            ElseIf Not bolOptimize_Cancel Then
                 btOptimize_Convert_Click(Nothing, Nothing)
             End If
         End If

@@ -181,6 +181,9 @@ Partial Public Class frmMain
         ' Power saving stays off for the whole batch and is switched back on at the end and when
         ' the form closes.
         CPowerManager.PowerSaveOff()
+        ' The button stays disabled until the batch ends, so a second click cannot start a batch
+        ' inside this one.
+        btConversion_Convert.Enabled = False
 
         Dim oProgress = New cProgress()
         Dim oProgress_Total = New cProgress With {.MaxCount = ResetProgress()}
@@ -293,6 +296,7 @@ Partial Public Class frmMain
                         System.Windows.Forms.Application.DoEvents()
                     End If
                 Loop Until Process.HasExited
+                Process.Dispose()
 
                 Status("Calculate statistics... ")
                 Dim ProcessPropEdit As Process = New Process()
@@ -306,18 +310,18 @@ Partial Public Class frmMain
                 ' Statistics tags are written into the new file before it replaces the source.
                 ProcessPropEdit.StartInfo.Arguments = "--add-track-statistics-tags """ + sDestFile + """"
 
+                ' This polls every 50 ms with DoEvents instead of blocking, so the window keeps
+                ' repainting while mkvpropedit runs. A mkvpropedit that cannot start is passed over.
                 Try
                     ProcessPropEdit.Start()
+                    Do
+                        If ProcessPropEdit.HasExited Then Exit Do
+                        Sleep(50)
+                        Application.DoEvents()
+                    Loop
                 Catch ex As Exception
                 End Try
-
-                ' This polls every 50 ms with DoEvents instead of blocking, so the window keeps
-                ' repainting while mkvpropedit runs.
-                Do
-                    If ProcessPropEdit.HasExited Then Exit Do
-                    Sleep(50)
-                    Application.DoEvents()
-                Loop
+                ProcessPropEdit.Dispose()
 
                 ' Timestamps are copied while the source still exists; they are read from the file
                 ' that is deleted two steps later.
@@ -343,6 +347,7 @@ Partial Public Class frmMain
         Next
         ResetProgress()
         Status(mLanguage.Lang.Waiting)
+        btConversion_Convert.Enabled = True
 
         CPowerManager.PowerSaveOn()
     End Sub
@@ -478,6 +483,7 @@ Partial Public Class frmMain
                 width = newWidth
             End If
         Next
+        g.Dispose()
         ' An 8 pixel margin is added to the widest measured entry.
         senderComboBox.DropDownWidth = width + 8
     End Sub
@@ -485,8 +491,8 @@ Partial Public Class frmMain
 
 #Region "Kontextmenü"
     Private Sub cmLV_Opening(sender As Object, e As CancelEventArgs) Handles cmLV.Opening
-        ' Opening the file path needs exactly one selected item.
-        miOptimize_OpenFilePath.Enabled = lvOptimize_MKV.SelectedItems.Count = 1
+        ' Opening the file path needs exactly one selected item in the list that opens the menu.
+        miOptimize_OpenFilePath.Enabled = DirectCast(cmLV.SourceControl, ListView).SelectedItems.Count = 1
     End Sub
 #End Region
 

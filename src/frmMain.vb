@@ -90,7 +90,9 @@ Partial Public Class frmMain
         ' division. With a 400-pixel panel and 37.6 percent: 400 / 100 * 38 = 152 pixels are
         ' filled. An empty Tag converts to 0 and fills nothing.
         Dim iWidth As Integer = CInt(pn.Width / 100 * CInt(pn.Tag))
-        e.Graphics.FillRectangle(New SolidBrush(Form_Colors.Navigation_Title), 0, 0, iWidth, pn.Height)
+        Using br As New SolidBrush(Form_Colors.Navigation_Title)
+            e.Graphics.FillRectangle(br, 0, 0, iWidth, pn.Height)
+        End Using
     End Sub
 
 #End Region

@@ -128,8 +128,11 @@ Module mAllgemein
       s = New XmlSerializer(obj.GetType)
 
       fs = File.Create(Filename)
-      s.Serialize(fs, obj)
-      fs.Close()
+      Try
+        s.Serialize(fs, obj)
+      Finally
+        fs.Close()
+      End Try
     End If
   End Sub
 

@@ -47,9 +47,11 @@ Module mExternalPrograms
         Dim sr As String = ""
         Try
             sr = myProcess.StandardOutput.ReadToEnd
+            myProcess.WaitForExit()
         Catch ex As Exception
 
         End Try
+        myProcess.Dispose()
 
         Dim sVersion As String = ""
         For Each line As String In sr.Split(New String() {vbNewLine}, StringSplitOptions.None)
@@ -66,7 +68,9 @@ Module mExternalPrograms
 
             If CInt(line.Replace("v", "").Split("."c)(0)) < 21 Then
                 MsgHinweis(Lang.MKVToolNix_Wrong_Version)
-                Application.Exit()
+                ' End stops the program here; Application.Exit would only close the forms and
+                ' let the start run on with the old tools.
+                End
             End If
 
             Dim strVersion As String = Download("https://www.updates.example/mkvtoolnix.php")

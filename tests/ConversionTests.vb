@@ -30,6 +30,34 @@ Public Class ConversionTests
         Assert.Equal(datOld, File.GetLastWriteTime(strFile))
     End Sub
 
+    ''' <summary>A user can click the Convert button again only where it is enabled.</summary>
+    <Fact>
+    Public Sub Convert_ClickedAgainDuringTheRun_ConvertsEachFileOnce()
+        Dim strFolder As String = NewFolder()
+        MakeMkv(strFolder, "a.mkv")
+        MakeMkv(strFolder, "b.mkv")
+        Dim frm As frmMain = StartMain()
+        frm.btConversion.PerformClick()
+        frm.cbConversion_Profile.Text = ShippedProfile
+        frm.tbConversion_Folder.Text = strFolder
+        frm.btConversion_Search.PerformClick()
+        For Each itm As ListViewItem In frm.lvConversion_MKV.Items
+            itm.Checked = True
+        Next
+        Dim tm As New Timer With {.Interval = 1}
+        AddHandler tm.Tick, Sub()
+                                tm.Stop()
+                                If frm.btConversion_Convert.Enabled Then frm.btConversion_Convert.PerformClick()
+                            End Sub
+        tm.Start()
+        frm.btConversion_Convert.PerformClick()
+
+        Assert.True(frm.btConversion_Convert.Enabled)
+        frm.Close()
+        Assert.Equal({"a.mkv", "b.mkv"}, Directory.GetFiles(strFolder).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
+        Assert.All(Directory.GetFiles(strFolder), Sub(f) Assert.Equal({"A_AC3", "A_AC3", "A_AC3"}, New CMedia With {.MkvPfad = Stubs}.GetMediaInfo(f).Audio.Select(Function(a) a.CodecId)))
+    End Sub
+
     <Fact>
     Public Sub ProfileDialog_AddEditDelete_AndPlaceholdersGoToTheCaret()
         Dim strFolder As String = NewFolder()

@@ -28,17 +28,17 @@ Public Class OptimizeConvertTests
     End Sub
 
     ''' <summary>
-    ''' The file is A/film.mkv under the searched folder R; O is the new folder. Only German audio is
-    ''' kept, so the new file has 1 audio track and the old one 3.
+    ''' The file is A/film.mkv under the searched folder R; O is the new folder. Only English audio is
+    ''' kept, so the new file has that 1 audio track, made default, and the old one its 3.
     ''' </summary>
     <Theory>
-    <InlineData("bak", "R/A/film.mkv=1|R/A/film.mkv.bak=3")>
-    <InlineData("remux", "R/A/Remux/film.mkv=1|R/A/film.mkv=3")>
-    <InlineData("delete", "R/A/film.mkv=1")>
-    <InlineData("new", "O/film.mkv=1|R/A/film.mkv=3")>
-    <InlineData("new-structure", "O/A/film.mkv=1|R/A/film.mkv=3")>
-    <InlineData("new-delete", "O/film.mkv=1")>
-    <InlineData("new-rename", "O/film.mkv=1|R/A/film.mkv.bak=3")>
+    <InlineData("bak", "R/A/film.mkv=eng default|R/A/film.mkv.bak=ger default,eng,und")>
+    <InlineData("remux", "R/A/Remux/film.mkv=eng default|R/A/film.mkv=ger default,eng,und")>
+    <InlineData("delete", "R/A/film.mkv=eng default")>
+    <InlineData("new", "O/film.mkv=eng default|R/A/film.mkv=ger default,eng,und")>
+    <InlineData("new-structure", "O/A/film.mkv=eng default|R/A/film.mkv=ger default,eng,und")>
+    <InlineData("new-delete", "O/film.mkv=eng default")>
+    <InlineData("new-rename", "O/film.mkv=eng default|R/A/film.mkv.bak=ger default,eng,und")>
     Public Sub Convert_EachOldFileMode_PutsNewAndOldFileInPlace(strMode As String, strExpected As String)
         Dim strTop As String = NewFolder()
         Dim strRoot As String = Path.Combine(strTop, "R")
@@ -56,12 +56,31 @@ Public Class OptimizeConvertTests
                                            s.nf_Rename_File = (strMode = "new-rename")
                                        End Sub)
         SearchAndTick(frm, strRoot)
-        frm.tbOptimize_Audio.Text = "ger"
+        frm.tbOptimize_Audio.Text = "eng"
         frm.btOptimize_Convert.PerformClick()
         frm.Close()
 
         Dim loFiles = Directory.GetFiles(strTop, "*", SearchOption.AllDirectories).OrderBy(Function(f) f, StringComparer.Ordinal)
-        Assert.Equal(strExpected, String.Join("|", loFiles.Select(Function(f) f.Substring(strTop.Length + 1) & "=" & Tracks(f).Count(Function(t) t.StartsWith("audio")))))
+        Dim audio = Function(f As String) String.Join(",", Tracks(f).Where(Function(t) t.StartsWith("audio ")).Select(Function(t) t.Substring(6)))
+        Assert.Equal(strExpected, String.Join("|", loFiles.Select(Function(f) f.Substring(strTop.Length + 1) & "=" & audio(f))))
+    End Sub
+
+    <Fact>
+    Public Sub Convert_NewFolderDialogCancelled_LeavesTheFileAsItWas()
+        Dim strFolder As String = NewFolder()
+        Dim strFile As String = MakeMkv(strFolder, "dialog-cancelled.mkv")
+        Dim frm As frmMain = StartMain(Sub(s)
+                                           s.Rename_File = False
+                                           s.Copy_File_to_new_Folder = True
+                                           s.nf_Delete_Original_File = True
+                                       End Sub)
+        SearchAndTick(frm, strFolder)
+        frm.tbOptimize_Audio.Text = "ger"
+        AnswerDialog(Sub() frm.btOptimize_Convert.PerformClick(), Sub(f) f.DialogResult = DialogResult.Cancel)
+        frm.Close()
+
+        Assert.Equal(Original, String.Join("|", Tracks(strFile)))
+        Assert.False(File.Exists(Path.Combine(Application.StartupPath, "dialog-cancelled.mkv")))
     End Sub
 
     <Fact>
@@ -269,6 +288,21 @@ Public Class OptimizeListTests
                       End Function
         Assert.Equal(strFolder, waitFor(Path.Combine(strTools, "explorer.exe.txt")))
         Assert.Equal(Path.Combine(strFolder, "b.mkv"), waitFor(Path.Combine(strTools, "mkvtoolnix-gui.exe.txt")))
+
+        ' Opened on the Convert list, the menu opens the folder of that list's selected file.
+        File.Delete(Path.Combine(strTools, "explorer.exe.txt"))
+        frm.lvOptimize_MKV.SelectedItems.Clear()
+        Dim strOther As String = NewFolder()
+        File.Copy(Path.Combine(strFolder, "a.mkv"), Path.Combine(strOther, "c.mkv"))
+        frm.btConversion.PerformClick()
+        frm.tbConversion_Folder.Text = strOther
+        frm.btConversion_Search.PerformClick()
+        frm.lvConversion_MKV.Items(0).Selected = True
+        Raise(frm.cmLV, "SetSourceControl", frm.lvConversion_MKV)
+        Raise(frm.cmLV, "OnOpening", New ComponentModel.CancelEventArgs)
+        Assert.True(frm.miOptimize_OpenFilePath.Enabled)
+        click(frm.miOptimize_OpenFilePath)
+        Assert.Equal(strOther, waitFor(Path.Combine(strTools, "explorer.exe.txt")))
 
         ' The size column sorts by the byte count; a second click turns the order round.
         Raise(frm.lvOptimize_MKV, "OnColumnClick", New ColumnClickEventArgs(1))

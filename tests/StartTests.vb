@@ -17,6 +17,23 @@ Public Class StartTests
         frm.Close()
     End Sub
 
+    ''' <summary>
+    ''' A timer beside the context menu in a form's components. Mono's ContextMenuStrip(container) does
+    ''' not add the menu to the container, so it is added here as .NET does.
+    ''' </summary>
+    <Fact>
+    Public Sub Language_ComponentsWithATimer_TextsTheMenu()
+        SetVars()
+        Dim cnt As New ComponentModel.Container
+        Dim tm As New Timer(cnt)
+        Dim cm As New ContextMenuStrip
+        cnt.Add(cm)
+        cm.Items.Add(New ToolStripMenuItem("Open") With {.Name = "miTest_Open"})
+        Get_Language(New Form With {.Name = "frmTest"}, cnt.Components)
+
+        Assert.Contains("<frmTest.miTest_Open Value=""Open""", File.ReadAllText(Dateien.Language))
+    End Sub
+
     <Fact>
     Public Sub Navigation_ButtonsOpenTheirPage()
         Dim frm As frmMain = StartMain()
