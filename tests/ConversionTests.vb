@@ -44,13 +44,10 @@ Public Class ConversionTests
         For Each itm As ListViewItem In frm.lvConversion_MKV.Items
             itm.Checked = True
         Next
-        Dim tm As New Timer With {.Interval = 1}
-        AddHandler tm.Tick, Sub()
-                                tm.Stop()
-                                If frm.btConversion_Convert.Enabled Then frm.btConversion_Convert.PerformClick()
-                            End Sub
-        tm.Start()
-        frm.btConversion_Convert.PerformClick()
+        OnceDuring(Sub() frm.btConversion_Convert.PerformClick(),
+                   Sub()
+                       If frm.btConversion_Convert.Enabled Then frm.btConversion_Convert.PerformClick()
+                   End Sub)
 
         Assert.True(frm.btConversion_Convert.Enabled)
         frm.Close()

@@ -106,6 +106,18 @@ Module Harness
         target.GetType.GetMethod(strMethod, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, args)
     End Sub
 
+    ''' <summary>Runs the action while a timer does the other step once, at its first tick inside the run.</summary>
+    Public Sub OnceDuring(action As Action, during As Action)
+        Dim tm As New Timer With {.Interval = 1}
+        AddHandler tm.Tick, Sub()
+                                tm.Stop()
+                                during()
+                            End Sub
+        tm.Start()
+        action()
+        tm.Stop()
+    End Sub
+
     ''' <summary>
     ''' Runs the action while a timer answers the first dialog it opens with the given button, and
     ''' returns that dialog's title ("" when none opened).

@@ -192,13 +192,7 @@ Public Class OptimizeConvertTests
         Dim frm As frmMain = StartMain()
         SearchAndTick(frm, strFolder)
         frm.tbOptimize_Audio.Text = "ger"
-        Dim tm As New Timer With {.Interval = 1}
-        AddHandler tm.Tick, Sub()
-                                tm.Stop()
-                                frm.btOptimize_Cancel.PerformClick()
-                            End Sub
-        tm.Start()
-        frm.btOptimize_Convert.PerformClick()
+        OnceDuring(Sub() frm.btOptimize_Convert.PerformClick(), Sub() frm.btOptimize_Cancel.PerformClick())
 
         Assert.Equal({"a.mkv", "b.mkv"}, Directory.GetFiles(strFolder).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
         Assert.All(Directory.GetFiles(strFolder), Sub(f) Assert.Equal(3, Tracks(f).Count(Function(t) t.StartsWith("audio"))))

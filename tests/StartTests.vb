@@ -53,18 +53,15 @@ Public Class StartTests
         frm.tbOptimize_Audio.Text = "ger"
         Dim bolPageThere As Boolean = True
         Dim exClick As Exception = Nothing
-        Dim tm As New Timer With {.Interval = 1}
-        AddHandler tm.Tick, Sub()
-                                tm.Stop()
-                                bolPageThere = frm.tcMain.TabPages.Contains(frm.tpSettings)
-                                Try
-                                    frm.btSettings.PerformClick()
-                                Catch ex As Exception
-                                    exClick = ex
-                                End Try
-                            End Sub
-        tm.Start()
-        frm.btOptimize_Convert.PerformClick()
+        OnceDuring(Sub() frm.btOptimize_Convert.PerformClick(),
+                   Sub()
+                       bolPageThere = frm.tcMain.TabPages.Contains(frm.tpSettings)
+                       Try
+                           frm.btSettings.PerformClick()
+                       Catch ex As Exception
+                           exClick = ex
+                       End Try
+                   End Sub)
 
         Assert.False(bolPageThere)
         Assert.Null(exClick)
