@@ -103,7 +103,7 @@ Partial Public Class frmMain
             Exit Sub
         End If
 
-        ' The folder group stays disabled during the scan; RefreshMediaList_Conversation enables
+        ' The folder group stays disabled during the scan; RefreshMediaList_Conversion enables
         ' it again.
         gbConversion_Folder.Enabled = False
 
@@ -121,12 +121,12 @@ Partial Public Class frmMain
             loMediaInfos.Add(_media.GetMediaInfo(strFilename))
         Next
 
-        RefreshMediaList_Conversation()
+        RefreshMediaList_Conversion()
 
         If lvConversion_MKV.Items.Count = 0 Then mAllgemein.MsgHinweis(mLanguage.Lang.No_Files_Found)
     End Sub
 
-    Private Sub RefreshMediaList_Conversation()
+    Private Sub RefreshMediaList_Conversion()
         lvConversion_MKV.Items.Clear()
         ' The list sorts on every Add with the shared sorter, whose column may be one the Optimize
         ' list has and this list lacks.
@@ -399,18 +399,18 @@ Partial Public Class frmMain
         dlg.ShowNewFolderButton = False
         If System.IO.Directory.Exists(tbFFMPEG.Text) = True Then dlg.SelectedPath = tbFFMPEG.Text
         If dlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Dim MkvPfad As String
+            Dim FFmpegPfad As String
 
-            MkvPfad = dlg.SelectedPath
+            FFmpegPfad = dlg.SelectedPath
             ' The path gets a trailing backslash so "ffmpeg.exe" can be appended; it is cleared if
             ' the tool is missing.
-            If Not MkvPfad.EndsWith("\") Then MkvPfad = MkvPfad + "\"
-            If System.IO.File.Exists(MkvPfad + "ffmpeg.exe") = False Then
+            If Not FFmpegPfad.EndsWith("\") Then FFmpegPfad = FFmpegPfad + "\"
+            If System.IO.File.Exists(FFmpegPfad + "ffmpeg.exe") = False Then
                 MsgHinweis(mLanguage.Lang.FFmpeg_not_found)
-                MkvPfad = ""
+                FFmpegPfad = ""
             End If
 
-            tbFFMPEG.Text = MkvPfad
+            tbFFMPEG.Text = FFmpegPfad
         End If
     End Sub
 

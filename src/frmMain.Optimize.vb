@@ -3,7 +3,6 @@ Imports System.IO
 Imports System.Runtime.Serialization.Formatters.Binary
 Imports Microsoft.VisualBasic.FileIO.FileSystem
 Imports MKV_Optimizer_v3.CSubtitles
-Imports MKV_Optimizer_v3.frmProgress
 
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
@@ -488,8 +487,8 @@ Partial Public Class frmMain
                         If File.Exists(strFilenameOutput) Then
                             ' Bytes saved is the input size minus the output size. It is shown
                             ' beside the original size.
-                            Dim strSize As Long = My.Computer.FileSystem.GetFileInfo(strFilenameInput).Length - My.Computer.FileSystem.GetFileInfo(strFilenameOutput).Length
-                            lvItem.SubItems(1).Text = String.Format("{0} ({1})", GetBytes(New FileInfo(strFilenameInput).Length), GetBytes(strSize))
+                            Dim lngSize As Long = My.Computer.FileSystem.GetFileInfo(strFilenameInput).Length - My.Computer.FileSystem.GetFileInfo(strFilenameOutput).Length
+                            lvItem.SubItems(1).Text = String.Format("{0} ({1})", GetBytes(New FileInfo(strFilenameInput).Length), GetBytes(lngSize))
 
                             ' The original must leave its name first. If the backup or delete
                             ' fails, the Move below fails because the target exists, and the

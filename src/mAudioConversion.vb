@@ -113,15 +113,15 @@ Module mAudioConversion
         ' Example: culture "de" with only <Name lang="en">AAC</Name> adds <Name
         ' lang="de">AAC</Name>. Without an English entry, AddNode adds no element.
         If boLang_Name Then
-            Dim xButton As XmlNode = AddNode(xDoc.SelectSingleNode("Audioconversion"), "Name", sacName)
-            If xButton IsNot Nothing Then xButton.InnerText = sacName
-            AddAttribute(xButton, "lang", Globalization.CultureInfo.CurrentCulture.TwoLetterISOLanguageName.ToLower, True)
+            Dim xNewNode As XmlNode = AddNode(xDoc.SelectSingleNode("Audioconversion"), "Name", sacName)
+            If xNewNode IsNot Nothing Then xNewNode.InnerText = sacName
+            AddAttribute(xNewNode, "lang", Globalization.CultureInfo.CurrentCulture.TwoLetterISOLanguageName.ToLower, True)
         End If
 
         If boLang_Description Then
-            Dim xButton As XmlNode = AddNode(xDoc.SelectSingleNode("Audioconversion"), "Description", sacDescription)
-            If xButton IsNot Nothing Then xButton.InnerText = sacDescription
-            AddAttribute(xButton, "lang", Globalization.CultureInfo.CurrentCulture.TwoLetterISOLanguageName.ToLower, True)
+            Dim xNewNode As XmlNode = AddNode(xDoc.SelectSingleNode("Audioconversion"), "Description", sacDescription)
+            If xNewNode IsNot Nothing Then xNewNode.InnerText = sacDescription
+            AddAttribute(xNewNode, "lang", Globalization.CultureInfo.CurrentCulture.TwoLetterISOLanguageName.ToLower, True)
         End If
 
         ' Saved only when an element was added, so unchanged profiles are not rewritten.
