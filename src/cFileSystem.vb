@@ -14,8 +14,6 @@ Public Class cFileSystem
         li.Verzeichnisnamen = New List(Of String)
 
         Dim sDir As New Stack(Of String)
-        Dim aktVerzName As String = ""
-        Dim alteVerzName As String = ""
 
         sDir.Push(initial)
 
@@ -25,11 +23,6 @@ Public Class cFileSystem
             ' A folder that throws while being read, such as one with access denied, loses its
             ' remaining files and subfolders, and the search goes on with the next folder.
             Try
-                aktVerzName = dir.Replace(initial, "")
-                If Not alteVerzName = aktVerzName Then
-                    alteVerzName = aktVerzName
-                End If
-
                 If IsNothing(lbStatus) = False Then
                     lbStatus.Text = String.Format("{0} {1}", Lang.Searching_in_Folder, dir)
                     lbStatus.Refresh()

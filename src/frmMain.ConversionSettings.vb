@@ -234,13 +234,12 @@ Partial Public Class frmMain
 
                 Process.Start()
 
-                Dim Pfad As StreamReader = Process.StandardError
                 Dim zeile As String = ""
 
                 ' Stderr is read line by line with DoEvents so the window stays responsive; the
                 ' loop ends once the process has exited.
                 Do
-                    zeile = Pfad.ReadLine
+                    zeile = Process.StandardError.ReadLine
                     System.Windows.Forms.Application.DoEvents()
 
                     If IsNothing(zeile) = False Then

@@ -449,8 +449,7 @@ Partial Public Class frmMain
                         ' not an exception.
                         Dim fltSecToGo As Double = ((tmpSecSinceStart / fltProgress) * 100) - tmpSecSinceStart
 
-                        Dim tmpTimeStart As DateTime = tmpTime
-                        Dim tmpSecSinceStart_File As Double = DateDiff(DateInterval.Second, tmpTimeStart, Now)
+                        Dim tmpSecSinceStart_File As Double = DateDiff(DateInterval.Second, tmpTime, Now)
                         Dim fltSecToGo_File As Double = ((tmpSecSinceStart_File / fltProgressStep) * 100) - tmpSecSinceStart_File
 
                         SetProgress(fltProgressStep, String.Format("{0}: {1}%  [{2}]", Lang.Progress, fltProgressStep.ToString("##0.00"), FormatSeconds(fltSecToGo_File, "HH:mm:ss")), pnProgress_File)

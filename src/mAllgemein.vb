@@ -138,12 +138,10 @@ Module mAllgemein
 
   Function GetFreeDiskSpace(ByVal sDrv As String) As Long
     Dim lpFreeBytesAvailable As ULong
-    Dim lpDrv As String
     Dim lpTotalNumberOfBytes As ULong
     Dim lpTotalNumberOfFreeBytes As ULong
 
-    lpDrv = sDrv
-    Call GetDiskFreeSpaceEx(lpDrv, lpFreeBytesAvailable, lpTotalNumberOfBytes, lpTotalNumberOfFreeBytes)
+    Call GetDiskFreeSpaceEx(sDrv, lpFreeBytesAvailable, lpTotalNumberOfBytes, lpTotalNumberOfFreeBytes)
 
     Return CLng(lpFreeBytesAvailable)
   End Function

@@ -165,7 +165,6 @@ Module mAudioConversion
 
         xDoc.Load(strFile)
 
-        Dim acl As New Audioconversion()
         For Each xNode As XmlNode In xDoc.SelectSingleNode("Audioconversion").ChildNodes
             Select Case xNode.Name.ToLower
                 Case "name"

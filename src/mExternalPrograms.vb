@@ -28,8 +28,6 @@ Module mExternalPrograms
     End Function
 
     Public Function GetMkvToolNixVersion(sFolder As String) As String
-        Dim ShowMessage As Boolean = True
-
         If sFolder = "" Then Return ""
         Dim myProcess As New Process()
 
@@ -55,9 +53,8 @@ Module mExternalPrograms
 
         Dim sVersion As String = ""
         For Each line As String In sr.Split(New String() {vbNewLine}, StringSplitOptions.None)
-            ' ShowMessage is always True here, so only lines starting with "mkvmerge" are used,
-            ' and only the first one.
-            If ShowMessage <> line.ToLower.StartsWith("mkvmerge") Then Continue For
+            ' Only the first line starting with "mkvmerge" is used.
+            If Not line.ToLower.StartsWith("mkvmerge") Then Continue For
             line = line.Substring(line.IndexOf(" ", StringComparison.Ordinal) + 1)
             If line.Contains("(") AndAlso line.Contains(")") Then
                 ' Example: "mkvmerge v21.0.0 ('Name') 64-bit" becomes "v21.0.0, 64-bit"; the major

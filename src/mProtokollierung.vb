@@ -75,7 +75,7 @@ Module mProtokollierung
                 Protokoll.ID = "0"
             End If
             ' Type comes before module, padded to 6 and 20 characters.
-            Dim aLine As String = String.Format("[{0}] [{2,-6}] [{1,-20}] [{3,-3}] {4}", stamp, Protokoll.Modul.ToString.ToUpper, Protokoll.Typ.ToString.ToUpper, Protokoll.ID, strText)
+            Dim aLine As String = String.Format("[{0}] [{2,-6}] [{1,-20}] [{3,-3}] {4}", stamp, Protokoll.Modul.ToUpper, Protokoll.Typ.ToString.ToUpper, Protokoll.ID, strText)
             Try
                 ' Write errors are ignored, so the entry is lost instead of stopping the program.
                 My.Computer.FileSystem.WriteAllText(Dateien.LOG_Protokollierung, aLine & ControlChars.NewLine, True, System.Text.Encoding.Default)
