@@ -11,9 +11,11 @@ Partial Public Class frmMain
 #End Region
     ''' <summary>
     ''' While a run is active the Conversion and Settings tabs are removed so they cannot be opened;
-    ''' passing True adds them back at the end of the tab strip.
+    ''' passing True adds them back at the end of the tab strip, the Conversion tab only where it was
+    ''' there before the run.
     ''' </summary>
     Private Sub RunOptimize(Enabled As Boolean)
+        Static bolConversion As Boolean
         gbOptimize_Folder.Enabled = Enabled
         gbOptimize_Found.Enabled = Enabled
         cbOptimize_AudioType.Enabled = Enabled
@@ -27,13 +29,14 @@ Partial Public Class frmMain
         btOptimize_RemoveMeta.Enabled = Enabled
 
         If Enabled = True Then
-            tcMain.TabPages.Add(tpConversion)
+            If bolConversion Then tcMain.TabPages.Add(tpConversion)
             tcMain.TabPages.Add(tpSettings)
             btOptimize_Cancel.Visible = False
             btOptimize_Cancel.Enabled = False
             btOptimize_Convert.Visible = True
             btOptimize_Convert.Enabled = True
         Else
+            bolConversion = tcMain.TabPages.Contains(tpConversion)
             tcMain.TabPages.Remove(tpConversion)
             tcMain.TabPages.Remove(tpSettings)
             btOptimize_Cancel.Enabled = True

@@ -74,8 +74,8 @@ Module mAudioConversion
     End Function
 
     ''' <summary>
-    ''' Reading can write: a missing current-language Name or Description is added and the file is
-    ''' saved. The root element must be named "Audioconversion".
+    ''' Reading can write: a missing current-language Name or Description is added, an untagged one
+    ''' is tagged, and the file is saved. The root element must be named "Audioconversion".
     ''' </summary>
     Public Function GetAudioConversion_Lang(strFile As String) As Audioconversion
         Dim xDoc As New XmlDocument()
@@ -85,12 +85,13 @@ Module mAudioConversion
         Dim boLang_Description As Boolean = True
         Dim sacName As String = ""
         Dim sacDescription As String = ""
+        Dim boTagged As Boolean = False
 
         For Each xNode As XmlNode In xDoc.SelectSingleNode("Audioconversion").ChildNodes
             Select Case xNode.Name.ToLower
                 Case "name"
                     ' An element without attributes is treated as English and tagged lang="en".
-                    If xNode.Attributes.Count = 0 Then AddAttribute(xNode, "lang", "en", True)
+                    If xNode.Attributes.Count = 0 Then AddAttribute(xNode, "lang", "en", True) : boTagged = True
                     If GetAttribute(xNode, "lang") = Globalization.CultureInfo.CurrentCulture.TwoLetterISOLanguageName.ToLower Then
                         boLang_Name = False
                     End If
@@ -99,7 +100,7 @@ Module mAudioConversion
                     End If
 
                 Case "description"
-                    If xNode.Attributes.Count = 0 Then AddAttribute(xNode, "lang", "en", True)
+                    If xNode.Attributes.Count = 0 Then AddAttribute(xNode, "lang", "en", True) : boTagged = True
                     If GetAttribute(xNode, "lang") = Globalization.CultureInfo.CurrentCulture.TwoLetterISOLanguageName.ToLower Then
                         boLang_Description = False
                     End If
@@ -124,8 +125,8 @@ Module mAudioConversion
             AddAttribute(xNewNode, "lang", Globalization.CultureInfo.CurrentCulture.TwoLetterISOLanguageName.ToLower, True)
         End If
 
-        ' Saved only when an element was added, so unchanged profiles are not rewritten.
-        If boLang_Description Or boLang_Name Then xDoc.Save(strFile)
+        ' Saved only when an element was added or tagged, so unchanged profiles are not rewritten.
+        If boLang_Description Or boLang_Name Or boTagged Then xDoc.Save(strFile)
 
         Dim AC As New Audioconversion()
         ' Second pass: Name and Description come only from current-language elements, which exist

@@ -55,62 +55,72 @@ Public Class ConversionTests
         Assert.All(Directory.GetFiles(strFolder), Sub(f) Assert.Equal({"A_AC3", "A_AC3", "A_AC3"}, New CMedia With {.MkvPfad = Stubs}.GetMediaInfo(f).Audio.Select(Function(a) a.CodecId)))
     End Sub
 
-    <Fact>
-    Public Sub ProfileDialog_AddEditDelete_AndPlaceholdersGoToTheCaret()
-        Dim strFolder As String = NewFolder()
-        MakeMkv(strFolder, "film.mkv")
-        Dim frm As frmMain = StartMain()
-        frm.btConversion.PerformClick()
-        ' The profile buttons are enabled once a search has found files.
-        frm.tbConversion_Folder.Text = strFolder
-        frm.btConversion_Search.PerformClick()
-        Dim insert = Sub(cm As ContextMenuStrip, mi As ToolStripItem) Raise(cm, "OnItemClicked", New ToolStripItemClickedEventArgs(mi))
-        AnswerDialog(Sub() frm.btConversion_Add.PerformClick(),
-                     Sub(f)
-                         Dim dlg = DirectCast(f, frmAudioConversion)
-                         dlg.tbProfilename.Text = "Test MP3"
-                         dlg.tbDescription.Text = "first"
-                         dlg.tbCommandline.Text = "-y -i  -c:a libmp3lame"
-                         dlg.tbCommandline.SelectionStart = 6
-                         insert(dlg.cmCLI, dlg.miCLI_Source)
-                         dlg.tbOutputfile.Text = "-mp3"
-                         dlg.tbOutputfile.SelectionStart = 0
-                         insert(dlg.cmOutput, dlg.miOutput_Filename)
-                         insert(dlg.cmOutput, dlg.miOutput_Extension)
-                         dlg.btOK.PerformClick()
-                         ' The dialog is kept for the next call; the edit must load its fields anew.
-                         dlg.tbCommandline.Text = ""
-                     End Sub)
-        Assert.Contains("Test MP3", frm.cbConversion_Profile.Items.Cast(Of String))
-        Dim strProfile As String = GetAudioConversion_File("Test MP3")
-        Dim ac As Audioconversion = GetAudioConversion_Lang(strProfile)
-        Assert.Equal("-y -i {source} -c:a libmp3lame", ac.Arguments)
-        Assert.Equal("{filename}{fileextension}-mp3", ac.Outputfile)
-        ' The list has found ffmpeg.exe through the FFmpeg folder.
-        Assert.Equal(Path.Combine(Stubs, "ffmpeg.exe"), ac.Filename)
+    ''' <summary>Under an English culture a new profile is written without lang attributes; reading adds them.</summary>
+    <Theory>
+    <InlineData("")>
+    <InlineData("en-US")>
+    Public Sub ProfileDialog_AddEditDelete_AndPlaceholdersGoToTheCaret(strCulture As String)
+        Dim ciOld As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(strCulture)
+        Try
+            Dim strFolder As String = NewFolder()
+            MakeMkv(strFolder, "film.mkv")
+            Dim frm As frmMain = StartMain()
+            frm.btConversion.PerformClick()
+            ' The profile buttons are enabled once a search has found files.
+            frm.tbConversion_Folder.Text = strFolder
+            frm.btConversion_Search.PerformClick()
+            Dim insert = Sub(cm As ContextMenuStrip, mi As ToolStripItem) Raise(cm, "OnItemClicked", New ToolStripItemClickedEventArgs(mi))
+            AnswerDialog(Sub() frm.btConversion_Add.PerformClick(),
+                         Sub(f)
+                             Dim dlg = DirectCast(f, frmAudioConversion)
+                             dlg.tbProfilename.Text = "Test MP3"
+                             dlg.tbDescription.Text = "first"
+                             dlg.tbCommandline.Text = "-y -i  -c:a libmp3lame"
+                             dlg.tbCommandline.SelectionStart = 6
+                             insert(dlg.cmCLI, dlg.miCLI_Source)
+                             dlg.tbOutputfile.Text = "-mp3"
+                             dlg.tbOutputfile.SelectionStart = 0
+                             insert(dlg.cmOutput, dlg.miOutput_Filename)
+                             insert(dlg.cmOutput, dlg.miOutput_Extension)
+                             dlg.btOK.PerformClick()
+                             ' The dialog is kept for the next call; the edit must load its fields anew.
+                             dlg.tbCommandline.Text = ""
+                         End Sub)
+            Assert.Contains("Test MP3", frm.cbConversion_Profile.Items.Cast(Of String))
+            Dim strProfile As String = GetAudioConversion_File("Test MP3")
+            Dim ac As Audioconversion = GetAudioConversion_Lang(strProfile)
+            Assert.Equal("-y -i {source} -c:a libmp3lame", ac.Arguments)
+            Assert.Equal("{filename}{fileextension}-mp3", ac.Outputfile)
+            ' The list has found ffmpeg.exe through the FFmpeg folder.
+            Assert.Equal(Path.Combine(Stubs, "ffmpeg.exe"), ac.Filename)
 
-        frm.cbConversion_Profile.Text = "Test MP3"
-        Dim strShown As String = ""
-        AnswerDialog(Sub() frm.btConversion_Edit.PerformClick(),
-                     Sub(f)
-                         Dim dlg = DirectCast(f, frmAudioConversion)
-                         strShown = dlg.tbCommandline.Text
-                         dlg.tbDescription.Text = "second"
-                         dlg.btOK.PerformClick()
-                     End Sub)
-        Assert.Equal("-y -i {source} -c:a libmp3lame", strShown)
-        ' The edit keeps the program, so the profile stays in the list.
-        Assert.Contains("Test MP3", frm.cbConversion_Profile.Items.Cast(Of String))
-        Assert.Equal(Path.Combine(Stubs, "ffmpeg.exe"), GetAudioConversion("Test MP3").Filename)
-        frm.cbConversion_Profile.Text = "Test MP3"
-        Assert.Equal("second", frm.lbConversion_Description.Text)
+            frm.cbConversion_Profile.Text = "Test MP3"
+            Dim strShown As String = ""
+            AnswerDialog(Sub() frm.btConversion_Edit.PerformClick(),
+                         Sub(f)
+                             Dim dlg = DirectCast(f, frmAudioConversion)
+                             strShown = dlg.tbCommandline.Text
+                             dlg.tbDescription.Text = "second"
+                             dlg.btOK.PerformClick()
+                         End Sub)
+            Assert.Equal("-y -i {source} -c:a libmp3lame", strShown)
+            ' The edit keeps the program, so the profile stays in the list.
+            Assert.Contains("Test MP3", frm.cbConversion_Profile.Items.Cast(Of String))
+            Assert.Equal(Path.Combine(Stubs, "ffmpeg.exe"), GetAudioConversion("Test MP3").Filename)
+            frm.cbConversion_Profile.Text = "Test MP3"
+            Assert.Equal("second", frm.lbConversion_Description.Text)
+            Assert.Contains(">second</Description>", File.ReadAllText(strProfile))
 
-        Silent = False
-        Assert.Equal("Question", AnswerDialog(Sub() frm.btConversion_Delete.PerformClick()))
-        Silent = True
-        Assert.DoesNotContain("Test MP3", frm.cbConversion_Profile.Items.Cast(Of String))
-        Assert.False(File.Exists(strProfile))
-        frm.Close()
+            Silent = False
+            Assert.Equal("Question", AnswerDialog(Sub() frm.btConversion_Delete.PerformClick()))
+            Silent = True
+            Assert.DoesNotContain("Test MP3", frm.cbConversion_Profile.Items.Cast(Of String))
+            Assert.False(File.Exists(strProfile))
+            frm.Close()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = ciOld
+        End Try
     End Sub
 
     <Fact>

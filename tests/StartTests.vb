@@ -71,6 +71,28 @@ Public Class StartTests
         Assert.Same(frm.tpSettings, frm.tcMain.SelectedTab)
         frm.Close()
     End Sub
+
+    ''' <summary>
+    ''' A first start without the FFmpeg folder: the shipped profile names ffmpeg.exe as it came,
+    ''' so no profile is listed and Load removes the Convert page.
+    ''' </summary>
+    <Fact>
+    Public Sub Navigation_ConvertPageRemovedByLoad_StaysRemovedAfterARemux()
+        Dim strFolder As String = NewFolder()
+        MakeMkv(strFolder, "film.mkv")
+        SetVars()
+        Dim strShipped As String = Path.Combine(Ordner.Profiles, "AC3.audio.xml")
+        Dim ac As Audioconversion = GetAudioConversion_Lang(strShipped)
+        ac.Filename = "ffmpeg.exe"
+        SetAudioConversion_Lang(strShipped, ac)
+        Dim frm As frmMain = StartMain(Sub(s) s.Path_FFmpeg = "")
+        Assert.False(frm.tcMain.TabPages.Contains(frm.tpConversion))
+        SearchAndTick(frm, strFolder)
+        frm.btOptimize_Convert.PerformClick()
+        frm.btConversion.PerformClick()
+        Assert.Same(frm.tpOptimize, frm.tcMain.SelectedTab)
+        frm.Close()
+    End Sub
 End Class
 
 Public Class MediaTests
